@@ -1,0 +1,52 @@
+Partial Class frmSizing
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtSheaveDiameter As System.Windows.Forms.TextBox
+    Friend WithEvents lblSheaveDiameter As System.Windows.Forms.Label
+    Friend WithEvents rdoDriveVBelt As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoDriveDirect As System.Windows.Forms.RadioButton
+    Friend WithEvents txtPctSaturation As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents lblSheaveToEndUOM As System.Windows.Forms.Label
+    Friend WithEvents lblHubWidthUOM As System.Windows.Forms.Label
+    Friend WithEvents lblSheaveDiameterUOM As System.Windows.Forms.Label
+    Friend WithEvents txtSheaveToEnd As System.Windows.Forms.TextBox
+    Friend WithEvents lblSheaveToEnd As System.Windows.Forms.Label
+    Friend WithEvents cboDriveSide As System.Windows.Forms.ComboBox
+    Friend WithEvents lblDriveSide As System.Windows.Forms.Label
+    Friend WithEvents txtHubWidth As System.Windows.Forms.TextBox
+    Friend WithEvents lblHubWidth As System.Windows.Forms.Label
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtSpeed As System.Windows.Forms.TextBox
+    Friend WithEvents cboModel As System.Windows.Forms.ComboBox
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents cboJacketHeatUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents lblJacketHeat As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents cboDischargeTempUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents lblDischargeTemp As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents cboRequiredHPUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents lblRequiredHP As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents lblPressureRatio As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents cboActInletVolumeUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents lblActInletVolume As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents lstWarnings As System.Windows.Forms.ListBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents cboCoolingWaterFlowUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents lblCoolingWaterFlow As System.Windows.Forms.Label
+    Friend WithEvents txtNotes As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents cboTotalCoolingWaterFlowUOM2c As System.Windows.Forms.ComboBox
+    Friend WithEvents lblTotalCoolingWaterFlow2c As System.Windows.Forms.Label
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents cboHighestJacketHeatUOM2c As System.Windows.Forms.ComboBox
+    Friend WithEvents lblHighestJacketHeat2c As System.Windows.Forms.Label
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents cboSecondStageDischgTempUOM2c As System.Windows.Forms.ComboBox
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmSizing
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox23 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox22 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox24 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblCoolingWaterFlowS1 As System.Windows.Forms.Label
+    Friend WithEvents cboJacketHeatUOMS1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblJacketHeatS1 As System.Windows.Forms.Label
+    Friend WithEvents cboDischgTempUOMS1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblDischgTempS1 As System.Windows.Forms.Label
+    Friend WithEvents cboRequiredHPUOMS1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblRequiredHPS1 As System.Windows.Forms.Label
+    Friend WithEvents lblPressureRatioS1 As System.Windows.Forms.Label
+    Friend WithEvents cboActInletVolumeUOMS1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblActInletVolumeS1 As System.Windows.Forms.Label
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+    Friend WithEvents txtSpeedS1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents cboModelS1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents Label81 As System.Windows.Forms.Label
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents Label82 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox25 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label83 As System.Windows.Forms.Label
+    Friend WithEvents cboCoolingWaterFlowUOMS2 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblCoolingWaterFlowS2 As System.Windows.Forms.Label
+    Friend WithEvents cboJacketHeatUOMS2 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblJacketHeatS2 As System.Windows.Forms.Label
+    Friend WithEvents cboDischgTempUOMS2 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblDischgTempS2 As System.Windows.Forms.Label
+    Friend WithEvents cboRequiredHPUOMS2 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblRequiredHPS2 As System.Windows.Forms.Label
+    Friend WithEvents lblPressureRatioS2 As System.Windows.Forms.Label
+    Friend WithEvents cboActInletVolumeUOMS2 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblActInletVolumeS2 As System.Windows.Forms.Label
+    Friend WithEvents Label90 As System.Windows.Forms.Label
+    Friend WithEvents txtSpeedS2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label92 As System.Windows.Forms.Label
+    Friend WithEvents cboModelS2 As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox27 As System.Windows.Forms.GroupBox
+    Friend WithEvents lstWarningsS1 As System.Windows.Forms.ListBox
+    Friend WithEvents GroupBox28 As System.Windows.Forms.GroupBox
+    Friend WithEvents lstWarningsS2 As System.Windows.Forms.ListBox
+    Friend WithEvents rdoSizeAsBooster As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoSizeAsSingle As System.Windows.Forms.RadioButton
+End Class
