@@ -1,0 +1,6 @@
+#!/usr/bin/env bash
+# Builds everything, starts the SQL Server stand-in, and runs the tests under Mono and Xvfb.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build TelviRex.slnx -nologo -v q
+xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/net48/TelviRex.Tests.dll
