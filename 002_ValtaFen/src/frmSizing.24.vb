@@ -232,7 +232,7 @@ Partial Public Class frmSizing
         Else
             lblInletTempurature.Text += " C"
         End If
-        Dim dtUOM As DataTable = SelbeBex.GardeLia.Conversions.GetPressureUOMDT
+        Dim dtUOM As DataTable = Conversions.GetPressureUOMDT
         ' The unit text is appended only when an ID matches. With no match the pressure is shown
         ' bare.
         For Each row In dtUOM.Rows
@@ -384,20 +384,20 @@ Partial Public Class frmSizing
 
         If clsSizing.OilConsumptionUOM = 1 Then
 
-            txtPintsHr1.Text = SelbeBex.GardeLia.Conversions.RoundIt(clsSizing.OilConsumption + clsSizing.OilConsumptionFR, 3)
+            txtPintsHr1.Text = Conversions.RoundIt(clsSizing.OilConsumption + clsSizing.OilConsumptionFR, 3)
             ' The daily figure is the hourly sum times 24, rounded to 2 places. The hourly figure
             ' is rounded to 3.
-            txtPintsDay1.Text = SelbeBex.GardeLia.Conversions.RoundIt(((clsSizing.OilConsumption + clsSizing.OilConsumptionFR) * 24), 2)
+            txtPintsDay1.Text = Conversions.RoundIt(((clsSizing.OilConsumption + clsSizing.OilConsumptionFR) * 24), 2)
         Else
             ' 0.4731765 is litres per US pint. For example, 1.5 + 0.5 pints/hr gives 0.946 L/hr,
             ' and 22.71 L/day after the ×24.
-            txtPintsHr1.Text = SelbeBex.GardeLia.Conversions.RoundIt(clsSizing.OilConsumption * 0.4731765 + clsSizing.OilConsumptionFR * 0.4731765, 3)
-            txtPintsDay1.Text = SelbeBex.GardeLia.Conversions.RoundIt(((clsSizing.OilConsumption * 0.4731765 + clsSizing.OilConsumptionFR * 0.4731765) * 24), 2)
+            txtPintsHr1.Text = Conversions.RoundIt(clsSizing.OilConsumption * 0.4731765 + clsSizing.OilConsumptionFR * 0.4731765, 3)
+            txtPintsDay1.Text = Conversions.RoundIt(((clsSizing.OilConsumption * 0.4731765 + clsSizing.OilConsumptionFR * 0.4731765) * 24), 2)
         End If
 
         ' Drop rates are shown as whole drops.
-        txt14000Compressor1.Text = SelbeBex.GardeLia.Conversions.RoundIt(dOilConsumption, 0)
-        txt14000Rings1.Text = SelbeBex.GardeLia.Conversions.RoundIt(dOilConsumptionFR, 0)
+        txt14000Compressor1.Text = Conversions.RoundIt(dOilConsumption, 0)
+        txt14000Rings1.Text = Conversions.RoundIt(dOilConsumptionFR, 0)
 
         'get actual data from 2nd stage
         If clsSizing.Stage > 0 Then
@@ -420,18 +420,18 @@ Partial Public Class frmSizing
                 dOilConsumptionFR = 0
             End If
 
-            txt14000Compressor2.Text = SelbeBex.GardeLia.Conversions.RoundIt(dOilConsumption, 0)
-            txt14000Rings2.Text = SelbeBex.GardeLia.Conversions.RoundIt(dOilConsumptionFR, 0)
+            txt14000Compressor2.Text = Conversions.RoundIt(dOilConsumption, 0)
+            txt14000Rings2.Text = Conversions.RoundIt(dOilConsumptionFR, 0)
 
             ' Stage two's units follow stage one's setting. SaveLube always writes the same unit
             ' to both stages.
             If clsSizing.OilConsumptionUOM = 1 Then
 
-                txtPintsHr2.Text = SelbeBex.GardeLia.Conversions.RoundIt(clsSizing2.OilConsumption + clsSizing2.OilConsumptionFR, 3)
-                txtPintsDay2.Text = SelbeBex.GardeLia.Conversions.RoundIt(((clsSizing2.OilConsumption + clsSizing2.OilConsumptionFR) * 24), 2)
+                txtPintsHr2.Text = Conversions.RoundIt(clsSizing2.OilConsumption + clsSizing2.OilConsumptionFR, 3)
+                txtPintsDay2.Text = Conversions.RoundIt(((clsSizing2.OilConsumption + clsSizing2.OilConsumptionFR) * 24), 2)
             Else
-                txtPintsHr2.Text = SelbeBex.GardeLia.Conversions.RoundIt(clsSizing2.OilConsumption * 0.4731765 + clsSizing2.OilConsumptionFR * 0.4731765, 3)
-                txtPintsDay2.Text = SelbeBex.GardeLia.Conversions.RoundIt(((clsSizing2.OilConsumption * 0.4731765 + clsSizing2.OilConsumptionFR * 0.4731765) * 24), 2)
+                txtPintsHr2.Text = Conversions.RoundIt(clsSizing2.OilConsumption * 0.4731765 + clsSizing2.OilConsumptionFR * 0.4731765, 3)
+                txtPintsDay2.Text = Conversions.RoundIt(((clsSizing2.OilConsumption * 0.4731765 + clsSizing2.OilConsumptionFR * 0.4731765) * 24), 2)
             End If
 
         End If

@@ -87,7 +87,7 @@ Public Class mdiParent
         Dim filePaths() As String = Directory.GetFiles("C:\TelviRex", "*.sql")
         For Each fName As String In filePaths
 
-            theDate = fName.Substring(fName.LastIndexOf("\") + 1, 10)
+            theDate = Path.GetFileName(fName).Substring(0, 10)
             If theDate > Parameter.Value Then
                 Try
                     Dim strmReader As New StreamReader(fName, System.Text.Encoding.UTF8)
@@ -136,7 +136,7 @@ Public Class mdiParent
     End Sub
 
     Private Sub TelviRexHelpToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TelviRexHelpToolStripMenuItem.Click
-        System.Diagnostics.Process.Start(Application.StartupPath & "\TelviRexUserInstructions.pdf")
+        System.Diagnostics.Process.Start(Path.Combine(Application.StartupPath, "TelviRexUserInstructions.pdf"))
     End Sub
 
     Private Sub UOMDefaultsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UOMDefaultsToolStripMenuItem.Click
@@ -209,15 +209,15 @@ Public Class mdiParent
     End Sub
 
     Private Sub ConnectDB()
-        Dim decPassword As ValtaFen.Encryption.Data
-        Dim pwd As ValtaFen.Encryption.Data
-        Dim sym As ValtaFen.Encryption.Symmetric
+        Dim decPassword As SelbeBex.Encryption.Data
+        Dim pwd As SelbeBex.Encryption.Data
+        Dim sym As SelbeBex.Encryption.Symmetric
         If Server.Value.IndexOf("localdb") = -1 Then
             If Password.Value.Length > 0 Then
-                Dim key As Encryption.Data
-                sym = New ValtaFen.Encryption.Symmetric(ValtaFen.Encryption.Symmetric.Provider.Rijndael, True)
-                key = New ValtaFen.Encryption.Data("ENCRYPTION_KEY_PLACEHOLDER")
-                pwd = New ValtaFen.Encryption.Data
+                Dim key As SelbeBex.Encryption.Data
+                sym = New SelbeBex.Encryption.Symmetric(SelbeBex.Encryption.Symmetric.Provider.Rijndael, True)
+                key = New SelbeBex.Encryption.Data("ENCRYPTION_KEY_PLACEHOLDER")
+                pwd = New SelbeBex.Encryption.Data
                 pwd.Base64 = Password.Value
                 decPassword = sym.Decrypt(pwd, key)
                 SQLConn = New SqlConnection("Data Source=" & Server.Value & ";initial catalog=" & Database.Value & ";User ID=" & Username.Value & ";password=" & decPassword.ToString)

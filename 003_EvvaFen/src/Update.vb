@@ -11,16 +11,21 @@ Public Class Update
 
             Dim pList() As Process = Process.GetProcesses
             For i As Short = 0 To pList.Length - 1
-                Debug.Print(pList(i).ProcessName)
-                If pList(i).ProcessName.ToLower.IndexOf("rofloperformance") > -1 Then
-                    If MessageBox.Show("The TelviRex Performance software is currently running and needs to be closed before it can be updated.  Do you want to close it now?", "Confirm", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                        pList(i).Kill()
-                    Else
-                        ' Leaving here skips Application.Exit, so the form stays open and nothing
-                        ' is copied.
-                        Exit Sub
+                ' Mono reads each name only when asked, and throws for a process that has exited since
+                ' the list was taken: such a process is skipped.
+                Try
+                    Debug.Print(pList(i).ProcessName)
+                    If pList(i).ProcessName.ToLower.IndexOf("rofloperformance") > -1 Then
+                        If MessageBox.Show("The TelviRex Performance software is currently running and needs to be closed before it can be updated.  Do you want to close it now?", "Confirm", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+                            pList(i).Kill()
+                        Else
+                            ' Leaving here skips Application.Exit, so the form stays open and nothing
+                            ' is copied.
+                            Exit Sub
+                        End If
                     End If
-                End If
+                Catch ex As InvalidOperationException
+                End Try
             Next
             UpdateNewEXE()
         Catch ex As Exception
@@ -42,17 +47,17 @@ Public Class Update
             ' "\".
             If Directory.Exists(loc) Then
                 ' Copying the new bits to the old dir...
-                File.Copy(Application.StartupPath & "\TelviRexPerformance.exe", loc & "TelviRexPerformance.exe", True)
-                File.Copy(Application.StartupPath & "\SelbeBex.dll", loc & "SelbeBex.dll", True)
-                File.Copy(Application.StartupPath & "\TelviRexUserInstructions.pdf", loc & "TelviRexUserInstructions.pdf", True)
-                If Not Directory.Exists("C:\TelviRex") Then
-                    Directory.CreateDirectory("C:\TelviRex")
+                File.Copy(Path.Combine(Application.StartupPath, "TelviRexPerformance.exe"), loc & "TelviRexPerformance.exe", True)
+                File.Copy(Path.Combine(Application.StartupPath, "SelbeBex.dll"), loc & "SelbeBex.dll", True)
+                File.Copy(Path.Combine(Application.StartupPath, "TelviRexUserInstructions.pdf"), loc & "TelviRexUserInstructions.pdf", True)
+                If Not Directory.Exists(Path.Combine(loc, "C:\TelviRex")) Then
+                    Directory.CreateDirectory(Path.Combine(loc, "C:\TelviRex"))
                 End If
                 Dim a As String() = Directory.GetFiles(Application.StartupPath, "*.sql")
                 For Each b As String In a
                     ' Only the file name is kept, so each script lands directly in C:\TelviRex.
-                    Dim c As String = b.Substring(b.LastIndexOf("\") + 1)
-                    File.Copy(b, "C:\TelviRex\" + c, True)
+                    Dim c As String = Path.GetFileName(b)
+                    File.Copy(b, Path.Combine(loc, "C:\TelviRex", c), True)
                 Next
                 MessageBox.Show("Update Complete!")
             Else
@@ -70,10 +75,10 @@ Public Class Update
         For Each k As String In subkeys
             If k.IndexOf("TelviRexPerformance.exe") > -1 Then
                 'Return the folder
-                k = k.Replace("|", "\")
+                k = k.Replace("|", Path.DirectorySeparatorChar)
                 ' Registry subkey names use "|" in place of "\". Cutting after the last "\" keeps
                 ' the trailing backslash, so "C:|App|TelviRexPerformance.exe" becomes "C:\App\".
-                k = k.Substring(0, k.LastIndexOf("\") + 1)
+                k = k.Substring(0, k.LastIndexOf(Path.DirectorySeparatorChar) + 1)
                 Return k
             End If
         Next
