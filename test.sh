@@ -8,4 +8,6 @@ dotnet build TelviRex.slnx -nologo -v q
 export SQLSERVER_PORT=${SQLSERVER_PORT:-14331}
 pid=$(SQLSERVER_DIR=$(mktemp -d) bash stubs/start-sqlserver.sh)
 trap 'kill $pid' EXIT
-xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/net48/TelviRex.Tests.dll
+cd tests/bin/Debug/net48
+sed -i "s/127.0.0.1,[0-9]*/127.0.0.1,$SQLSERVER_PORT/" xunit.console.exe.config
+xvfb-run -a mono xunit.console.exe TelviRex.Tests.dll "$@"
