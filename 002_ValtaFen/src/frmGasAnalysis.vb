@@ -50,10 +50,10 @@ Public Class frmGasAnalysis
         Me.Text = "Performance " & clsProposal.Year & " " & clsProposal.SalesOffice & " " & clsProposal.ID & "-" & clsSizing.Alternate & " " & clsSizing.AlternateDescription
         txtMixtureName.Text = clsSizing.GasDescription
         txtInletTemp.Text = clsSizing.InletTemp
-        cboInletTempUOM.SelectedValue = clsSizing.InletTempUOM
+        cboInletTempUOM.SelectedValue = CInt(clsSizing.InletTempUOM)
 
         txtInletPressure.Text = clsSizing.InletPres
-        cboInletPressureUOM.SelectedValue = clsSizing.InletPresUOM
+        cboInletPressureUOM.SelectedValue = CInt(clsSizing.InletPresUOM)
         If clsSizing.InletPresType = UOMPresType.Ablsolute Then
             rdoInletPressureAbs.Checked = True
         Else
@@ -531,6 +531,19 @@ Public Class frmGasAnalysis
 
     End Sub
 
+    Private Sub grdGases_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdGases.MouseDown
+
+        ' Starts a drag: the pressed row, and a drag-size box around the press that MouseMove must
+        ' leave before the drag begins. A press outside the rows starts none.
+        clsfromIndex = grdGases.HitTest(e.X, e.Y).RowIndex
+        If clsfromIndex > -1 Then
+            clsdragRect = New Rectangle(New Point(e.X - SystemInformation.DragSize.Width \ 2, e.Y - SystemInformation.DragSize.Height \ 2), SystemInformation.DragSize)
+        Else
+            clsdragRect = Rectangle.Empty
+        End If
+
+    End Sub
+
     Private Sub grdGases_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdGases.MouseMove
 
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
@@ -660,8 +673,10 @@ Public Class frmGasAnalysis
               "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             Else
-                clsSizingGas.DeleteGasesBySizing(mintSizingID)
+                ' Closed first: closing validates the inlet boxes, whose handlers can write the
+                ' vapor row back.
                 Me.Close()
+                clsSizingGas.DeleteGasesBySizing(mintSizingID)
             End If
 
         Else
