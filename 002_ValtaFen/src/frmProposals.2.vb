@@ -50,9 +50,9 @@ Partial Public Class frmProposals
 			Dim dt As DataTable
 			Dim row As DataRow
 			' With no saved file, for example on first use, the grid keeps its default widths.
-			If System.IO.File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\gridWidth.xml") = True Then
+			If System.IO.File.Exists(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "gridWidth.xml")) = True Then
 				dt = New DataTable
-				dt.ReadXml(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\gridWidth.xml")
+				dt.ReadXml(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "gridWidth.xml"))
 				For Each row In dt.Rows
 					' Any exception ends the loop, so rows after it are not applied, and the
 					' message is shown.
@@ -91,7 +91,7 @@ Partial Public Class frmProposals
 
 		' The schema is written with the data so that SetWidths can read the file back into an
 		' empty DataTable and keep Width as an Integer.
-		dt.WriteXml(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\gridWidth.xml", XmlWriteMode.WriteSchema)
+		dt.WriteXml(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "gridWidth.xml"), XmlWriteMode.WriteSchema)
 	End Sub
 
 

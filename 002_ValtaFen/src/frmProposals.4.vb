@@ -55,9 +55,7 @@ Partial Public Class frmProposals
             clsProposals.SecondEngineer = CheckDBNull(grdProposals.Item("SecondEngineer", grdProposals.CurrentRow.Index).Value)
             clsProposals.SecondSalesPerson = CheckDBNull(grdProposals.Item("SecondSalesPerson", grdProposals.CurrentRow.Index).Value)
 
-            ' The DataGridView column indexer matches names regardless of case, so "THirdAgent"
-            ' finds the ThirdAgent column.
-            clsProposals.ThirdAgent = CheckDBNull(grdProposals.Item("THirdAgent", grdProposals.CurrentRow.Index).Value)
+            clsProposals.ThirdAgent = CheckDBNull(grdProposals.Item("ThirdAgent", grdProposals.CurrentRow.Index).Value)
             clsProposals.ThirdEngineer = CheckDBNull(grdProposals.Item("ThirdEngineer", grdProposals.CurrentRow.Index).Value)
             clsProposals.ThirdSalesPerson = CheckDBNull(grdProposals.Item("ThirdSalesPerson", grdProposals.CurrentRow.Index).Value)
 

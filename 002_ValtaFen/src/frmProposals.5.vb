@@ -262,9 +262,9 @@ Partial Public Class frmProposals
         Try
             ' Lists the sizings of the current proposal. Any failure is shown in a message and the
             ' panel still opens.
-            grdPrint.DataSource = clsSizings.RetrieveDTSizingsByProposalGrid(CInt(grdProposals.Item("proposalid", grdProposals.CurrentRow.Index).Value))
+            grdPrint.DataSource = clsSizings.RetrieveDTSizingsByProposalGrid(CInt(grdProposals.Item("ProposalID", grdProposals.CurrentRow.Index).Value))
             ' The ID column is hidden but stays in the data, because the print handler reads it.
-            grdPrint.Columns("sizingid").Visible = False
+            grdPrint.Columns("SizingID").Visible = False
             grdPrint.Refresh()
         Catch ex As Exception
             MessageBox.Show("LoadPringGrid-" & ex.Message)

@@ -58,7 +58,7 @@ Partial Public Class frmProposals
 			Dim strTempDir As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\"
 			' The temporary copy uses only the chosen file name, so the temporary files land in
 			' the local application data folder.
-			Dim sourceFile As String = SaveFileDialog1.FileName.Substring(SaveFileDialog1.FileName.LastIndexOf("\") + 1)
+			Dim sourceFile As String = IO.Path.GetFileName(SaveFileDialog1.FileName)
 			ds.WriteXml(strTempDir & sourceFile & ".tmp", XmlWriteMode.WriteSchema)
 			Dim fi As New System.IO.FileInfo(strTempDir & sourceFile & ".tmp")
 			' The copy below expects the compressed output at the same path without the .tmp
