@@ -167,6 +167,7 @@ Partial Class mdiParent
         Me.Controls.Add(Me.MenuStrip1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.IsMdiContainer = True
+        Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "mdiParent"
         Me.Text = "MelneRo Software"
         Me.MenuStrip1.ResumeLayout(False)

@@ -199,7 +199,7 @@ Public Class mdiParent
         End If
 
         Dim ds As New DataSet
-        ds.ReadXml("C:\telvirex\telvirex.rfdb")
+        ds.ReadXml("C:\Telvirex\telvirex.rfdb")
         ConnectDB()
         For Each dt As DataTable In ds.Tables
             CopyTable(dt)
