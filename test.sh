@@ -10,4 +10,5 @@ pid=$(SQLSERVER_DIR=$(mktemp -d) bash stubs/start-sqlserver.sh)
 trap 'kill $pid' EXIT
 cd tests/bin/Debug/net48
 sed -i "s/127.0.0.1,[0-9]*/127.0.0.1,$SQLSERVER_PORT/" xunit.console.exe.config
-xvfb-run -a mono xunit.console.exe TelviRex.Tests.dll "$@"
+export MONO_REGISTRY_PATH=$(mktemp -d)
+timeout 600 xvfb-run -a mono xunit.console.exe TelviRex.Tests.dll "$@"
