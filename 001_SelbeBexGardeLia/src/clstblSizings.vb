@@ -335,6 +335,49 @@ Partial Public Class clstblSizings
 
         Dim sSQL As String = "Select * from tblSizing Where 1=0"
 
+        ' Reads back what Export wrote: its stages become a new alternate of the loaded record's
+        ' proposal, under that record's keys, and its gases go to the new first stage. The loaded
+        ' record itself is left as it is. Any exception gives False and no rethrow.
+        Try
+            Dim o_clstblSizings As New clstblSizings
+            Dim o_clstblSizingGases As New clstblSizingGases
+            Dim iAlternate As Integer = RetrieveNewAlternate(ProposalID)
+            Dim iFirstStageID As Integer = 0
+
+            ds.ReadXml(argXMLPath)
+
+            ' Rows come in stage order, so the first stage is saved before a second stage that
+            ' points at its SizingID.
+            For Each dr As DataRow In ds.Tables("Sizing").Rows
+                o_clstblSizings.Create()
+                For Each dc As DataColumn In dr.Table.Columns
+                    If dc.ColumnName <> "SizingID" AndAlso Not IsDBNull(dr(dc)) Then CallByName(o_clstblSizings, dc.ColumnName, CallType.Let, dr(dc))
+                Next
+                o_clstblSizings.ProposalID = ProposalID
+                o_clstblSizings.Year = Year
+                o_clstblSizings.SalesOffice = SalesOffice
+                o_clstblSizings.ID = ID
+                o_clstblSizings.Alternate = iAlternate
+                If o_clstblSizings.Stage > 1 Then o_clstblSizings.Stage = iFirstStageID
+                o_clstblSizings.Save()
+                If iFirstStageID = 0 Then iFirstStageID = o_clstblSizings.SizingID
+            Next
+
+            For Each dr As DataRow In ds.Tables("SizingGases").Rows
+                o_clstblSizingGases.Create()
+                For Each dc As DataColumn In dr.Table.Columns
+                    If dc.ColumnName <> "SizingGasesID" AndAlso Not IsDBNull(dr(dc)) Then CallByName(o_clstblSizingGases, dc.ColumnName, CallType.Let, dr(dc))
+                Next
+                o_clstblSizingGases.SizingID = iFirstStageID
+                o_clstblSizingGases.Year = Year
+                o_clstblSizingGases.SalesOffice = SalesOffice
+                o_clstblSizingGases.Alternate = iAlternate
+                o_clstblSizingGases.Save()
+            Next
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
     End Function
 
     ''' <summary>

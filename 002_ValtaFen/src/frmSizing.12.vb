@@ -98,7 +98,7 @@ Partial Public Class frmSizing
         End If
 
         ' Set combos to UOM's
-        Dim sUOMs() As String = clsUOMs.UOMs.Split(",")
+        Dim sUOMs() As Integer = Array.ConvertAll(clsUOMs.UOMs.Split(","), Function(s) CInt(s))
         cboInletTempUOM.SelectedValue = sUOMs(0)
         cboElevationUOM.SelectedValue = sUOMs(1)
         cboAtmPressureUOM.SelectedValue = sUOMs(2)

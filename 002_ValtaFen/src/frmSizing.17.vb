@@ -198,7 +198,7 @@ Partial Public Class frmSizing
         ' 4 required HP, 5 jacket heat, 6 cooling water flow, 7 cooling media. This set reads
         ' index 7, so the list needs at least eight entries or an IndexOutOfRangeException
         ' follows.
-        Dim strArray() As String = clsUOMs.UOMs.Split(",")
+        Dim strArray() As Integer = Array.ConvertAll(clsUOMs.UOMs.Split(","), Function(s) CInt(s))
 
         cboInletTempUOM2c.SelectedValue = strArray(0)         '1
         cboICDischgTempUOM2c.SelectedValue = strArray(0)      '1
@@ -253,7 +253,7 @@ Partial Public Class frmSizing
             rdoStandard.Checked = False
         End If
 
-        Dim strArray() As String = clsUOMs.UOMs.Split(",")
+        Dim strArray() As Integer = Array.ConvertAll(clsUOMs.UOMs.Split(","), Function(s) CInt(s))
         cboInletTempUOMS1.SelectedValue = strArray(0)         '1
         cboInletPressureUOMS1.SelectedValue = strArray(2)
         cboDischgPressureUOMS1.SelectedValue = strArray(2)
@@ -301,7 +301,7 @@ Partial Public Class frmSizing
             rdoStandard.Checked = False
         End If
 
-        Dim strArray() As String = clsUOMs.UOMs.Split(",")
+        Dim strArray() As Integer = Array.ConvertAll(clsUOMs.UOMs.Split(","), Function(s) CInt(s))
 
         cboInletTempUOMS2.SelectedValue = strArray(0)         '1
         cboInletPressureUOMS2.SelectedValue = strArray(2)

@@ -364,6 +364,22 @@ Partial Public Class frmSizing
 
     End Sub
 
+    Private Sub ImportToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ImportToolStripMenuItem.Click
+        Dim OpenFileDialog1 As New OpenFileDialog
+        ' Import adds the file's sizing as this alternate number, which is then shown.
+        Dim iAlternate As Integer = clsSizing.RetrieveNewAlternate(clsSizing.ProposalID)
+        If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+            SaveSizing()
+            If clsSizing.Import(OpenFileDialog1.FileName) = True Then
+                clsSizing.RetrieveByAlternate(clsSizing.ProposalID, iAlternate)
+                mTotalAlternates = clsSizing.RetrieveAlternateCount(clsProposal.ProposalID)
+                mCurrentAlternate = mTotalAlternates
+                LoadForm()
+                MessageBox.Show("Import Complete!")
+            End If
+        End If
+    End Sub
+
     Private Sub ShowGasAnalysis()
         ' Saves first so the dialog sees current values. It then re-reads the sizing and reloads
         ' the form, because the dialog may change gas properties stored under this ID.

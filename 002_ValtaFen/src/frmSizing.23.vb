@@ -366,7 +366,7 @@ Partial Public Class frmSizing
         End If
 
         If txtKValue.Text = "0" Then
-            If txtMW.TextLength > 0 Then
+            If Val(txtMW.Text) > 0 Then
                 ' Estimates K from molecular weight only when K is blank or 0: k =
                 ' 2.1494·1.0018^MW·MW^-0.1946, rounded to 3 places. Example: MW 28.97 gives about
                 ' 1.176.
@@ -418,7 +418,7 @@ Partial Public Class frmSizing
         End If
 
         If txtKValue2c.Text = "0" Then
-            If txtMW2c.TextLength > 0 Then
+            If Val(txtMW2c.Text) > 0 Then
                 txtKValue2c.Text = RoundIt(2.1494 * 1.0018 ^ CDec(txtMW2c.Text) * CDec(txtMW2c.Text) ^ -0.1946, 3)
             End If
         End If

@@ -29,7 +29,7 @@ Partial Public Class frmSizing
             ' in front.
             If Me.TabControl1.TabPages.Count > 5 Then
                 'remove the combined/stage1/stage2 tabs
-                For Each newtab In Me.TabControl1.TabPages
+                For Each newtab In Me.TabControl1.TabPages.Cast(Of TabPage).ToArray
                     If newtab.Name = "tab2StageCombined" Then
                         Me.TabControl1.TabPages.Remove(newtab)
                     End If
@@ -106,17 +106,17 @@ Partial Public Class frmSizing
             txtKValue.ReadOnly = bHaveGasComposition
 
             Me.txtInletTemp.Text = CStr(RoundIt(clsSizing.InletTemp, 2))
-            Me.cboInletTempUOM.SelectedValue = clsSizing.InletTempUOM
+            Me.cboInletTempUOM.SelectedValue = CInt(clsSizing.InletTempUOM)
             Me.txtElevation.Text = CStr(clsSizing.Elevation)
-            Me.cboElevationUOM.SelectedValue = clsSizing.ElevationUOM
+            Me.cboElevationUOM.SelectedValue = CInt(clsSizing.ElevationUOM)
             Me.txtAtmPressure.Text = CStr(clsSizing.AtmPres)
-            Me.cboAtmPressureUOM.SelectedValue = clsSizing.AtmPresUOM
+            Me.cboAtmPressureUOM.SelectedValue = CInt(clsSizing.AtmPresUOM)
 
             Me.txtInletPressure.Text = CStr(RoundIt(clsSizing.InletPres, 2))
-            Me.cboInletPressureUOM.SelectedValue = clsSizing.InletPresUOM
+            Me.cboInletPressureUOM.SelectedValue = CInt(clsSizing.InletPresUOM)
             ' The old inlet pressure type is held at 0 while the radio button is set and takes the
-            ' stored type only afterward. Keep this order so the stored type is recorded after the
-            ' button already shows it.
+            ' type the button shows only afterward. Keep this order so that type is recorded after
+            ' the button already shows it.
             SizingCalcs.intOldInletPresType = 0
             ' Type 1 means absolute; every other value is shown as gauge.
             If clsSizing.InletPresType = 1 Then
@@ -124,9 +124,9 @@ Partial Public Class frmSizing
             Else
                 Me.rdoInletPressureGauge.Checked = True
             End If
-            SizingCalcs.intOldInletPresType = clsSizing.InletPresType
+            SizingCalcs.intOldInletPresType = If(clsSizing.InletPresType = 1, 1, 2)
             Me.txtDischgPressure.Text = CStr(RoundIt(clsSizing.DischgPres, 2))
-            Me.cboDischgPressureUOM.SelectedValue = clsSizing.DischgPresUOM
+            Me.cboDischgPressureUOM.SelectedValue = CInt(clsSizing.DischgPresUOM)
             ' Same ordering as the inlet pressure type above.
             SizingCalcs.intOldDischgPresType = 0
             If clsSizing.DischgPresType = 1 Then
@@ -134,15 +134,15 @@ Partial Public Class frmSizing
             Else
                 Me.rdoDischgPressureGauge.Checked = True
             End If
-            SizingCalcs.intOldDischgPresType = clsSizing.DischgPresType
+            SizingCalcs.intOldDischgPresType = If(clsSizing.DischgPresType = 1, 1, 2)
             Me.txtVolume.Text = CStr(RoundIt(clsSizing.Volume, 2))
-            Me.cboVolumeUOM.SelectedValue = clsSizing.VolumeUOM
+            Me.cboVolumeUOM.SelectedValue = CInt(clsSizing.VolumeUOM)
             Me.lblVolumeDetail.Text = GetFlowDetail(CInt(cboVolumeUOM.SelectedValue))
             Me.txtCoolingWaterTempIn.Text = CStr(clsSizing.CoolingWaterTemp)
             Me.txtCoolingWaterTempOut.Text = CStr(clsSizing.CoolingWaterTempOut)
-            Me.cboCoolingWaterTempInUOM.SelectedValue = clsSizing.CoolingWaterTempUOM
-            Me.cboCoolingWaterTempOutUOM.SelectedValue = clsSizing.CoolingWaterTempOutUOM
-            Me.cboCoolingMedia.SelectedValue = clsSizing.CoolingMediaUOM
+            Me.cboCoolingWaterTempInUOM.SelectedValue = CInt(clsSizing.CoolingWaterTempUOM)
+            Me.cboCoolingWaterTempOutUOM.SelectedValue = CInt(clsSizing.CoolingWaterTempOutUOM)
+            Me.cboCoolingMedia.SelectedValue = CInt(clsSizing.CoolingMediaUOM)
             ' Setting SelectedValue in code does not raise SelectionChangeCommitted, so the
             ' handler is called directly. It gets Nothing for sender and e and must not use them.
             Me.cboCoolingMedia_SelectionChangeCommitted(Nothing, Nothing)
@@ -163,7 +163,7 @@ Partial Public Class frmSizing
             End If
             Me.txtSheaveDiameter.Text = CStr(clsSizing.SheaveDiameter)
             Me.txtHubWidth.Text = CStr(clsSizing.HubWidth)
-            Me.cboDriveSide.SelectedValue = clsSizing.BeltDriveSide
+            Me.cboDriveSide.SelectedValue = CInt(clsSizing.BeltDriveSide)
             Me.txtSheaveToEnd.Text = CStr(clsSizing.SheaveToEndDistance)
             ' Any exception from selecting the model or from its handler is reported as the model
             ' being unavailable, and loading carries on.
@@ -245,26 +245,26 @@ Partial Public Class frmSizing
                 Me.cboPortAngle.ForeColor = Color.Black
             End If
             Me.lblActInletVolume.Text = CStr(clsSizing.ActInletVolume)
-            Me.cboActInletVolumeUOM.SelectedValue = clsSizing.ActInletVolumeUOM
+            Me.cboActInletVolumeUOM.SelectedValue = CInt(clsSizing.ActInletVolumeUOM)
             Me.lblActInletVolumeDetail.Text = GetFlowDetail(CInt(cboActInletVolumeUOM.SelectedValue))
             Me.lblPressureRatio.Text = CStr(clsSizing.PresRatio)
             Me.lblRequiredHP.Text = CStr(clsSizing.RequiredHP)
-            Me.cboRequiredHPUOM.SelectedValue = clsSizing.RequiredHPUOM
+            Me.cboRequiredHPUOM.SelectedValue = CInt(clsSizing.RequiredHPUOM)
 
 
             Me.lblOperatingTorque.Text = CStr(RoundIt(clsSizing.OperatingTorque, 1))
             Me.lblOpTorqueUOM.Text = GetTorqueUOM(clsSizing.OperatingTorqueUOM)
             Me.lblDischargeTemp.Text = CStr(clsSizing.DischargeTemp)
-            Me.cboDischargeTempUOM.SelectedValue = clsSizing.DischargeTempUOM
+            Me.cboDischargeTempUOM.SelectedValue = CInt(clsSizing.DischargeTempUOM)
             Me.cboDischargeTempUOM_SelectionChangeCommitted(Nothing, Nothing)
             ' TextChanged does not fire when the label already held the same text, so the handler
             ' is called directly to apply its effect on every load.
             Me.lblDischargeTemp_TextChanged(Nothing, Nothing)
 
             Me.lblJacketHeat.Text = CStr(clsSizing.JacketHeat)
-            Me.cboJacketHeatUOM.SelectedValue = clsSizing.JacketHeatUOM
+            Me.cboJacketHeatUOM.SelectedValue = CInt(clsSizing.JacketHeatUOM)
             Me.lblCoolingWaterFlow.Text = CStr(clsSizing.CoolingWater)
-            Me.cboCoolingWaterFlowUOM.SelectedValue = clsSizing.CoolingWaterUOM
+            Me.cboCoolingWaterFlowUOM.SelectedValue = CInt(clsSizing.CoolingWaterUOM)
 
             Me.clsSizingCurve.RetrieveBySizing(Me.clsSizing.SizingID, False)
             ' True when no performance curve rows are stored for this sizing.

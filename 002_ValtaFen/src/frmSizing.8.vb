@@ -49,20 +49,20 @@ Partial Public Class frmSizing
 
             '*** third group ****
             txtInletTemp2c.Text = CStr(RoundIt(clsSizing.InletTemp, 2))
-            cboInletTempUOM2c.SelectedValue = clsSizing.InletTempUOM
+            cboInletTempUOM2c.SelectedValue = CInt(clsSizing.InletTempUOM)
             txtICDischgTemp2c.Text = CStr(RoundIt(clsSizing.IntercoolerDischargeTemp, 2))
-            cboICDischgTempUOM2c.SelectedValue = clsSizing.ICDischargeTempUOM
+            cboICDischgTempUOM2c.SelectedValue = CInt(clsSizing.ICDischargeTempUOM)
 
             '*** fourth group ****
             txtElevation2c.Text = CStr(clsSizing.Elevation)
-            cboElevationUOM2c.SelectedValue = clsSizing.ElevationUOM
+            cboElevationUOM2c.SelectedValue = CInt(clsSizing.ElevationUOM)
             txtAtmPressure2c.Text = CStr(clsSizing.AtmPres)
-            cboAtmPressureUOM2c.SelectedValue = clsSizing.AtmPresUOM
+            cboAtmPressureUOM2c.SelectedValue = CInt(clsSizing.AtmPresUOM)
 
 
             '*** 5th group ****
             txtInletPressure2c.Text = CStr(RoundIt(clsSizing.InletPres, 2))
-            cboInletPressureUOM2c.SelectedValue = clsSizing.InletPresUOM
+            cboInletPressureUOM2c.SelectedValue = CInt(clsSizing.InletPresUOM)
 
             ' The old type is 0 while the radio changes and becomes the saved type only
             ' afterwards, so a CheckedChanged handler run during the change sees no previous type.
@@ -76,11 +76,11 @@ Partial Public Class frmSizing
             intOldInletPresType = clsSizing.InletPresType
 
             txtICPressureDrop.Text = CStr(clsSizing.IntercoolerDischargePress)
-            cboICPressureDropUOM2c.SelectedValue = clsSizing.ICDischargePressureUOM
+            cboICPressureDropUOM2c.SelectedValue = CInt(clsSizing.ICDischargePressureUOM)
 
             '*** 6th group ****
             txtFinalDischgPressure.Text = CStr(RoundIt(clsSizing2.DischgPres, 2))
-            cboFinalDischgPressureUOM2c.SelectedValue = clsSizing2.DischgPresUOM
+            cboFinalDischgPressureUOM2c.SelectedValue = CInt(clsSizing2.DischgPresUOM)
             intOldDischgPresType = 0
             If clsSizing2.DischgPresType = 1 Then
                 rdoFinalDischgPressureAbs2c.Checked = True
@@ -90,17 +90,17 @@ Partial Public Class frmSizing
             intOldDischgPresType = clsSizing2.DischgPresType
 
             txtVolume2c.Text = CStr(RoundIt(clsSizing.Volume, 2))
-            cboVolumeUOM2c.SelectedValue = clsSizing.VolumeUOM
+            cboVolumeUOM2c.SelectedValue = CInt(clsSizing.VolumeUOM)
 
             ' The unit is read back from the combo, so the detail text matches the unit actually
             ' selected.
             lblVolumeUOM2cDetail.Text = GetFlowDetail(CInt(cboVolumeUOM2c.SelectedValue))
 
             txtCoolingWaterTemp2c.Text = CStr(clsSizing.CoolingWaterTemp)
-            cboCoolingWaterTempUOM2c.SelectedValue = clsSizing.CoolingWaterTempUOM
+            cboCoolingWaterTempUOM2c.SelectedValue = CInt(clsSizing.CoolingWaterTempUOM)
             txtCoolingWaterTempOut2c.Text = CStr(clsSizing.CoolingWaterTempOut)
-            cboCoolingWaterTempOutUOM2c.SelectedValue = clsSizing.CoolingWaterTempOutUOM
-            cboCoolingMedia2c.SelectedValue = clsSizing.CoolingMediaUOM
+            cboCoolingWaterTempOutUOM2c.SelectedValue = CInt(clsSizing.CoolingWaterTempOutUOM)
+            cboCoolingMedia2c.SelectedValue = CInt(clsSizing.CoolingMediaUOM)
 
             '*** 7th group ****
             If clsSizing.MultiStageDrive = 1 Then
@@ -126,7 +126,7 @@ Partial Public Class frmSizing
             End If
             txtSheaveDiameterS1.Text = CStr(clsSizing.SheaveDiameter)
             txtHubWidthS1.Text = CStr(clsSizing.HubWidth)
-            cboDriveSideS1.SelectedValue = clsSizing.BeltDriveSide
+            cboDriveSideS1.SelectedValue = CInt(clsSizing.BeltDriveSide)
             txtSheaveToEndS1.Text = CStr(clsSizing.SheaveToEndDistance)
 
             If clsSizing2.DriveType = 1 Then
@@ -136,16 +136,16 @@ Partial Public Class frmSizing
             End If
             txtSheaveDiameterS2.Text = CStr(clsSizing2.SheaveDiameter)
             txtHubWidthS2.Text = CStr(clsSizing2.HubWidth)
-            cboDriveSideS2.SelectedValue = clsSizing2.BeltDriveSide
+            cboDriveSideS2.SelectedValue = CInt(clsSizing2.BeltDriveSide)
             txtSheaveToEndS2.Text = CStr(clsSizing2.SheaveToEndDistance)
 
             txtInletTempS1.Text = CStr(clsSizing.InletTemp)
-            cboInletTempUOMS1.SelectedValue = clsSizing.InletTempUOM
+            cboInletTempUOMS1.SelectedValue = CInt(clsSizing.InletTempUOM)
             txtInletTempS2.Text = CStr(clsSizing2.InletTemp)
-            cboInletTempUOMS2.SelectedValue = clsSizing2.InletTempUOM
+            cboInletTempUOMS2.SelectedValue = CInt(clsSizing2.InletTempUOM)
 
             txtInletPressureS1.Text = CStr(RoundIt(clsSizing.InletPres, 2))
-            cboInletPressureUOMS1.SelectedValue = clsSizing.InletPresUOM
+            cboInletPressureUOMS1.SelectedValue = CInt(clsSizing.InletPresUOM)
             intOldInletPresType1 = 0
             If clsSizing.InletPresType = 1 Then
                 rdoInletPressureAbsS1.Checked = True
@@ -155,7 +155,7 @@ Partial Public Class frmSizing
             intOldInletPresType1 = clsSizing.InletPresType
 
             txtInletPressureS2.Text = CStr(RoundIt(clsSizing2.InletPres, 2))
-            cboInletPressureUOMS2.SelectedValue = clsSizing2.InletPresUOM
+            cboInletPressureUOMS2.SelectedValue = CInt(clsSizing2.InletPresUOM)
             ' Unlike the other pressures, the old type is set before the radio changes, and any
             ' saved type other than 1 is stored as 2.
             intOldInletPresType2 = clsSizing2.InletPresType
@@ -167,7 +167,7 @@ Partial Public Class frmSizing
             End If
 
             txtDischgPressureS1.Text = CStr(RoundIt(clsSizing.DischgPres, 2))
-            cboDischgPressureUOMS1.SelectedValue = clsSizing.DischgPresUOM
+            cboDischgPressureUOMS1.SelectedValue = CInt(clsSizing.DischgPresUOM)
             intOldDischgPresType1 = 0
             If clsSizing.DischgPresType = 1 Then
                 rdoDischgPressureAbsS1.Checked = True
@@ -177,7 +177,7 @@ Partial Public Class frmSizing
             intOldDischgPresType1 = clsSizing.DischgPresType
 
             txtDischgPressureS2.Text = CStr(RoundIt(clsSizing2.DischgPres, 2))
-            cboDischgPressureUOMS2.SelectedValue = clsSizing2.DischgPresUOM
+            cboDischgPressureUOMS2.SelectedValue = CInt(clsSizing2.DischgPresUOM)
             intOldDischgPresType2 = 0
             If clsSizing2.DischgPresType = 1 Then
                 rdoDischgPressureAbsS2.Checked = True
@@ -341,42 +341,42 @@ Partial Public Class frmSizing
             End If
 
             lblActInletVolumeS1.Text = CStr(RoundIt(clsSizing.ActInletVolume, 2))
-            cboActInletVolumeUOMS1.SelectedValue = clsSizing.ActInletVolumeUOM
+            cboActInletVolumeUOMS1.SelectedValue = CInt(clsSizing.ActInletVolumeUOM)
             lblActInletVolumeUOMS1Detail.Text = GetFlowDetail(CInt(cboActInletVolumeUOMS1.SelectedValue))
 
             lblPressureRatioS1.Text = CStr(RoundIt(clsSizing.PresRatio, 2))
             lblRequiredHPS1.Text = CStr(clsSizing.RequiredHP)
-            cboRequiredHPUOMS1.SelectedValue = clsSizing.RequiredHPUOM
+            cboRequiredHPUOMS1.SelectedValue = CInt(clsSizing.RequiredHPUOM)
             lblDischgTempS1.Text = CStr(clsSizing.DischargeTemp)
-            cboDischgTempUOMS1.SelectedValue = clsSizing.DischargeTempUOM
+            cboDischgTempUOMS1.SelectedValue = CInt(clsSizing.DischargeTempUOM)
             ' Reapplies the unit-dependent display after the labels and units are set. It must run
             ' after both.
             cboDischgPressureUOM_SelectionChangeCommitted(Nothing, Nothing)
             lblDischgTempS1_TextChanged(Nothing, Nothing)
 
             lblJacketHeatS1.Text = CStr(clsSizing.JacketHeat)
-            cboJacketHeatUOMS1.SelectedValue = clsSizing.JacketHeatUOM
+            cboJacketHeatUOMS1.SelectedValue = CInt(clsSizing.JacketHeatUOM)
             lblCoolingWaterFlowS1.Text = CStr(clsSizing.CoolingWater)
-            cboCoolingWaterFlowUOMS1.SelectedValue = clsSizing.CoolingWaterUOM
+            cboCoolingWaterFlowUOMS1.SelectedValue = CInt(clsSizing.CoolingWaterUOM)
 
             lblActInletVolumeS2.Text = CStr(RoundIt(clsSizing2.ActInletVolume, 2))
-            cboActInletVolumeUOMS2.SelectedValue = clsSizing2.ActInletVolumeUOM
+            cboActInletVolumeUOMS2.SelectedValue = CInt(clsSizing2.ActInletVolumeUOM)
             lblActInletVolumeUOMS2Detail.Text = GetFlowDetail(CInt(cboActInletVolumeUOMS2.SelectedValue))
 
             lblPressureRatioS2.Text = CStr(RoundIt(clsSizing2.PresRatio, 2))
             lblRequiredHPS2.Text = CStr(clsSizing2.RequiredHP)
-            cboRequiredHPUOMS2.SelectedValue = clsSizing2.RequiredHPUOM
+            cboRequiredHPUOMS2.SelectedValue = CInt(clsSizing2.RequiredHPUOM)
             lblDischgTempS2.Text = CStr(clsSizing2.DischargeTemp)
-            cboDischgTempUOMS2.SelectedValue = clsSizing2.DischargeTempUOM
+            cboDischgTempUOMS2.SelectedValue = CInt(clsSizing2.DischargeTempUOM)
             cboDischgTempUOMS2_SelectionChangeCommitted(Nothing, Nothing)
             lblDischgTempS2_TextChanged(Nothing, Nothing)
             lblJacketHeatS2.Text = CStr(clsSizing2.JacketHeat)
-            cboJacketHeatUOMS2.SelectedValue = clsSizing2.JacketHeatUOM
+            cboJacketHeatUOMS2.SelectedValue = CInt(clsSizing2.JacketHeatUOM)
             lblCoolingWaterFlowS2.Text = CStr(clsSizing2.CoolingWater)
-            cboCoolingWaterFlowUOMS2.SelectedValue = clsSizing2.CoolingWaterUOM
+            cboCoolingWaterFlowUOMS2.SelectedValue = CInt(clsSizing2.CoolingWaterUOM)
 
             lblFirstStageInletVolume2c.Text = CStr(RoundIt(clsSizing.ActInletVolume, 2))
-            cboFirstStageInletVolumeUOM2c.SelectedValue = clsSizing.ActInletVolumeUOM
+            cboFirstStageInletVolumeUOM2c.SelectedValue = CInt(clsSizing.ActInletVolumeUOM)
             lblFirstStageInletVolumeDetail.Text = GetFlowDetail(CInt(cboFirstStageInletVolumeUOM2c.SelectedValue))
 
             ' Shows the larger of the two stage ratios, with stage 2 on a tie. For example, 3.2
@@ -389,7 +389,7 @@ Partial Public Class frmSizing
             ' Stage 2 power is converted into stage 1's unit before adding, and the total is
             ' labelled with stage 1's unit.
             lblTotalHPRequired2c.Text = CStr(clsSizing.RequiredHP + PowerConvert(clsSizing2.RequiredHP, clsSizing2.RequiredHPUOM, clsSizing.RequiredHPUOM))
-            cboTotalHPRequiredUOM2c.SelectedValue = clsSizing.RequiredHPUOM
+            cboTotalHPRequiredUOM2c.SelectedValue = CInt(clsSizing.RequiredHPUOM)
             ' Torques are added as stored, with no conversion. The total and both stage labels
             ' take stage 1's torque unit.
             lblTotalOpTorque2c.Text = CStr(RoundIt(clsSizing.OperatingTorque + clsSizing2.OperatingTorque, 1))
@@ -400,16 +400,16 @@ Partial Public Class frmSizing
             lblOpTorqueUOMS2.Text = GetTorqueUOM(clsSizing.OperatingTorqueUOM)
 
             lblSecondStageDischgTemp.Text = CStr(clsSizing2.DischargeTemp)
-            cboSecondStageDischgTempUOM2c.SelectedValue = clsSizing2.DischargeTempUOM
+            cboSecondStageDischgTempUOM2c.SelectedValue = CInt(clsSizing2.DischargeTempUOM)
             cboSecondStageDischgTempUOM2c_SelectionChangeCommitted(Nothing, Nothing)
             lblSecondStageDischgTemp_TextChanged(Nothing, Nothing)
             ' Stage 2 jacket heat is converted to stage 1's unit and added, so this shows the sum
             ' of both stages in stage 1's unit.
             lblHighestJacketHeat2c.Text = CStr(clsSizing.JacketHeat + EnergyConvert(clsSizing2.JacketHeat, clsSizing2.JacketHeatUOM, clsSizing.JacketHeatUOM))
-            cboHighestJacketHeatUOM2c.SelectedValue = clsSizing.JacketHeatUOM
+            cboHighestJacketHeatUOM2c.SelectedValue = CInt(clsSizing.JacketHeatUOM)
             ' Stage 2 cooling water flow is converted to stage 1's unit before the sum.
             lblTotalCoolingWaterFlow2c.Text = CStr(clsSizing.CoolingWater + FlowConvert(clsSizing2.CoolingWater, clsSizing2.CoolingWaterUOM, clsSizing.CoolingWaterUOM))
-            cboTotalCoolingWaterFlowUOM2c.SelectedValue = clsSizing.CoolingWaterUOM
+            cboTotalCoolingWaterFlowUOM2c.SelectedValue = CInt(clsSizing.CoolingWaterUOM)
 
             ' Warnings come from both stage records, each by its own SizingID.
             LoadWarnings2Stage(clsSizing.SizingID, clsSizing2.SizingID)
