@@ -95,7 +95,7 @@ Public Class clstblSizingPerformanceCurve
     ''' </summary>
     Public Function RetrieveDTMinMaxPowerVolume(ByVal argSizingID As Integer, ByVal argID As Integer) As DataTable
         Dim sql As String
-        sql = "select min(power) as minp, max(power) as maxp, min(Volume) as minf, max(Volume) as maxf, UOM from tblSizingPerformanceCurve where SizingID = " & argSizingID & " Group by UOM"
+        sql = "select min(power) as minp, max(power) as maxp, min(Volume) as minf, max(Volume) as maxf, UOM from tblSizingPerformanceCurve where SizingID = " & argSizingID & " and ID = " & argID & " Group by UOM"
         Dim DT As DataTable = RetrieveDTSQL(sql)
 
 

@@ -747,7 +747,6 @@ Partial Class frmLube
         Me.btnPrint.TabIndex = 47
         Me.btnPrint.Text = "Print"
         Me.btnPrint.UseVisualStyleBackColor = True
-        Me.btnPrint.Visible = False
         '
         'btnGases
         '

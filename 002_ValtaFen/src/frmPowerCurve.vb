@@ -154,9 +154,9 @@ Public Class frmPowerCurve
             iFromUnits = 1
             iToUnits = 2
         End If
-        ' Every curve row loaded for this sizing is converted and saved, so each toggle rewrites
-        ' all stored power values.
-        clsSizingCurve.MoveFirst()
+        ' Every curve row of this sizing is read again, converted and saved, so each toggle
+        ' rewrites all stored power values from the values stored by the last one.
+        clsSizingCurve.RetrieveBySizing(mSizingID, 0)
         Do While clsSizingCurve.EOF = False
             clsSizingCurve.Power = PowerConvert(clsSizingCurve.Power, iFromUnits, iToUnits)
             If iToUnits = 1 Then

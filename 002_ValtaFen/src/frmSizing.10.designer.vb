@@ -7,6 +7,8 @@ Partial Public Class frmSizing
     Friend WithEvents btnPrintCurve As System.Windows.Forms.Button
     Friend WithEvents btnPrintPoint As System.Windows.Forms.Button
     Friend WithEvents StartupTorqueToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LubeToolStripMenuItem As New System.Windows.Forms.ToolStripMenuItem("&Lube")
+    Friend WithEvents PowerCurveToolStripMenuItem As New System.Windows.Forms.ToolStripMenuItem("&Power Curve")
     Friend WithEvents TabLinks As System.Windows.Forms.TabPage
     Friend WithEvents GroupBox18 As System.Windows.Forms.GroupBox
     Friend WithEvents Label2 As System.Windows.Forms.Label

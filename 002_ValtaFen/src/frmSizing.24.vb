@@ -88,6 +88,44 @@ Partial Public Class frmSizing
 
     End Sub
 
+    ''' <summary>
+    ''' Like the gas analysis dialog: saves first, opens the lube form on this sizing, then re-reads
+    ''' the sizing and reloads the form, because the dialog changes the oil values stored under
+    ''' this ID.
+    ''' </summary>
+    Private Sub LubeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LubeToolStripMenuItem.Click
+        If btnRecalc.Enabled = True Then SaveSizing()
+        Dim Lube As New frmLube
+        Lube.SizingID = clsSizing.SizingID
+        Lube.ShowDialog()
+        clsSizing.Retrieve(clsSizing.SizingID)
+        LoadForm()
+    End Sub
+
+    ''' <summary>
+    ''' Opens the power curve form on this sizing's curve rows, calculated first if needed, with
+    ''' the scales and power unit of those rows.
+    ''' </summary>
+    Private Sub PowerCurveToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PowerCurveToolStripMenuItem.Click
+        If btnRecalc.Enabled = True Then SaveSizing()
+        If iNeedsCurveCalc = True Then
+            CalcCurve()
+            iNeedsCurveCalc = False
+        End If
+        Dim PowerCurve As New frmPowerCurve
+        PowerCurve.SizingID = clsSizing.SizingID
+        For Each dr As DataRow In clsSizingCurve.RetrieveDTMinMaxPowerVolume(clsSizing.SizingID, 0).Rows
+            PowerCurve.MinScaleP = dr("minp")
+            PowerCurve.MaxScaleP = dr("maxp")
+            PowerCurve.MinScaleF = dr("minf")
+            PowerCurve.MaxScaleF = dr("maxf")
+            PowerCurve.UOM = dr("UOM")
+        Next
+        PowerCurve.ShowDialog()
+        clsSizing.Retrieve(clsSizing.SizingID)
+        LoadForm()
+    End Sub
+
 #End Region
 
 #Region "Functions"

@@ -74,7 +74,7 @@ Partial Class frmSizing
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CopyToolStripMenuItem1, Me.DeleteToolStripMenuItem1, Me.CToolStripMenuItem, Me.ReportsToolStripMenuItem, Me.AdminToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CopyToolStripMenuItem1, Me.DeleteToolStripMenuItem1, Me.CToolStripMenuItem, Me.LubeToolStripMenuItem, Me.PowerCurveToolStripMenuItem, Me.ReportsToolStripMenuItem, Me.AdminToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(832, 24)
