@@ -33,15 +33,6 @@ Public Class CurvesLubeReportsTests
         Return sizing
     End Function
 
-    Private Sub AddGas(ByVal sizingID As Integer, ByVal gasName As String, ByVal amount As Double)
-        Dim gas As New clstblSizingGases
-        gas.Create()
-        gas.SizingID = sizingID
-        gas.GasName = gasName
-        gas.GasAmount = amount
-        gas.Save()
-    End Sub
-
     ''' <summary>
     ''' A new project's sizing window with the seed case calculated by its Recalc button: air, 500
     ''' ACFM, 0 to 15 psig, 60 °F, direct drive (4CC at 752 rpm, 15.8 HP). With twoStage it is then
@@ -99,32 +90,6 @@ Public Class CurvesLubeReportsTests
                              tabs.SelectedTab = tabs.TabPages(name)
                              GetType(frmSizing).GetMethod("TabControl1_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {tabs, EventArgs.Empty})
                          End Sub)
-    End Function
-
-    ''' <summary>Runs an action that shows a modal form of type T, works on the form while it is open, then closes it.</summary>
-    Private Function WithDialog(Of T As Form)(ByVal action As Action, ByVal work As Action(Of T)) As List(Of String)
-        Dim failure As Exception = Nothing
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim dialog = Application.OpenForms.OfType(Of T).FirstOrDefault
-                                   If dialog Is Nothing OrElse Not dialog.Visible Then Return
-                                   timer.Stop()
-                                   Try
-                                       work(dialog)
-                                   Catch ex As Exception
-                                       failure = ex
-                                   Finally
-                                       dialog.Close()
-                                   End Try
-                               End Sub
-        timer.Start()
-        Try
-            Dim messages = Answering(action)
-            If failure IsNot Nothing Then Throw failure
-            Return messages
-        Finally
-            timer.Dispose()
-        End Try
     End Function
 
     ''' <summary>The reports shown in preview windows, whose windows are then closed.</summary>

@@ -19,17 +19,6 @@ Public Class GasAnalysisTests
         Return sizing.SizingID
     End Function
 
-    ''' <summary>A gas row on the sizing, with the gas table's properties.</summary>
-    Private Sub AddGas(ByVal sizingID As Integer, ByVal name As String, ByVal amount As Single)
-        Dim gas As New clstblGases
-        gas.Retrieve(name)
-        Dim row As New clstblSizingGases
-        row.Create()
-        row.SizingID = sizingID : row.ID = 99 : row.GasName = name : row.GasAmount = amount
-        row.SpecificGravity = gas.SpecificGravity : row.KValue = gas.KValue : row.MolecularWeight = gas.MolecularWeight
-        row.Save()
-    End Sub
-
     ''' <summary>The window as ShowGasAnalysis sets it up (SizingID), shown.</summary>
     Private Function Open(ByVal sizingID As Integer) As frmGasAnalysis
         Dim form As New frmGasAnalysis

@@ -104,32 +104,6 @@ Public Class ProjectsTests
         GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyPressEventArgs(Chr(13))})
     End Sub
 
-    ''' <summary>
-    ''' Runs the action while a timer types the file name into the file dialog's name box and
-    ''' clicks its Open/Save button, as a user would (Mono's dialog keeps them in private fields).
-    ''' A dialog still open a second later is cancelled, so none is left waiting.
-    ''' </summary>
-    Private Function ChoosingFile(ByVal dialog As FileDialog, ByVal file As String, ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
-        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-        Dim form As Form = GetType(CommonDialog).GetField("form", flags).GetValue(dialog)
-        Dim timer As New Timer With {.Interval = 20}
-        Dim ticks As Integer = 0
-        AddHandler timer.Tick, Sub()
-                                   If Not form.Visible Then Return
-                                   ticks += 1
-                                   If ticks > 50 Then form.DialogResult = DialogResult.Cancel
-                                   If ticks > 1 Then Return
-                                   CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = file
-                                   CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
-                               End Sub
-        timer.Start()
-        Try
-            Return Answering(action, answer)
-        Finally
-            timer.Dispose()
-        End Try
-    End Function
-
     <Fact>
     Public Sub ListsTheProjectsAndKeepsTheColumnWidths()
         NewProject(2025, "B", 2, "Second")
@@ -304,13 +278,11 @@ Public Class ProjectsTests
         Directory.CreateDirectory(folder)
         Try
             Dim file As String = Path.Combine(folder, "project.telvirex")
-            Dim exportDialog As SaveFileDialog = GetType(frmProposals).GetField("_SaveFileDialog1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(projects)
-            Assert.Equal({"Export Complete!"}, ChoosingFile(exportDialog, file, Sub() Find(Of Button)(projects, "btnExport").PerformClick()))
+            Assert.Equal({"Export Complete!"}, ChoosingFile(file, Sub() Find(Of Button)(projects, "btnExport").PerformClick()))
             Assert.True(IO.File.Exists(file))
 
-            Dim importDialog As OpenFileDialog = GetType(frmProposals).GetField("_OpenFileDialog1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(projects)
             Assert.Equal({"The performance already exists, do you want to replace the existing performance with the imported one?"},
-                         ChoosingFile(importDialog, file, Sub() Find(Of Button)(projects, "btnImport").PerformClick(), DialogResult.Yes))
+                         ChoosingFile(file, Sub() Find(Of Button)(projects, "btnImport").PerformClick(), DialogResult.Yes))
             Dim imported As New clstblProposals
             Assert.True(imported.RetrieveDuplicate(2025, "A", 1))
             Assert.NotEqual(source, imported.ProposalID)

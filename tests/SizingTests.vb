@@ -222,9 +222,9 @@ Public Class SizingTests
 
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
         f.SaveFileDialog1.InitialDirectory = folder
-        Assert.Equal({"Export Complete!"}, Answering(Sub() AcceptingFile(Sub() f.ExportToolStripMenuItem.PerformClick(), "")))
+        Assert.Equal({"Export Complete!"}, ChoosingFile("", Sub() f.ExportToolStripMenuItem.PerformClick()))
         Dim file = Directory.GetFiles(folder).Single
-        Assert.Equal({"Import Complete!"}, Answering(Sub() AcceptingFile(Sub() f.ImportToolStripMenuItem.PerformClick(), file)))
+        Assert.Equal({"Import Complete!"}, ChoosingFile(file, Sub() f.ImportToolStripMenuItem.PerformClick()))
         Assert.Equal({"2", "2 of 2", "4CC", power}, {f.txtAlternate.Text, f.lblTotalAlternates.Text, f.cboModel.Text, f.lblRequiredHP.Text})
     End Sub
 
@@ -420,21 +420,6 @@ Public Class SizingTests
         Return New clstblSizingWarnings().RetrieveDTSizingWarnings(sizingID).Rows.Cast(Of DataRow).Select(Function(w) CInt(w("SizeWarningNumber"))).ToArray
     End Function
 
-    ''' <summary>A gas analysis row of a sizing, with the gas table's properties.</summary>
-    Private Sub AddGas(ByVal sizingID As Integer, ByVal name As String, ByVal amount As Single)
-        Dim gas As New clstblGases
-        gas.Retrieve(name)
-        Dim row As New clstblSizingGases
-        row.Create()
-        row.SizingID = sizingID
-        row.GasName = name
-        row.GasAmount = amount
-        row.MolecularWeight = gas.MolecularWeight
-        row.SpecificGravity = gas.SpecificGravity
-        row.KValue = gas.KValue
-        row.Save()
-    End Sub
-
     ''' <summary>
     ''' A stored single-stage sizing of air at 60 °F from 0 psig at sea level, direct drive, water
     ''' at 85 to 105 °F, with any changes applied; returns its SizingID.
@@ -488,46 +473,11 @@ Public Class SizingTests
     ''' <summary>Runs an action that shows a modal form of type T, and closes that form once it is up.</summary>
     Private Function ClosingDialog(Of T As Form)(ByVal action As Action) As T
         Dim seen As T = Nothing
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim open = Application.OpenForms.OfType(Of T).FirstOrDefault
-                                   If open IsNot Nothing Then
-                                       seen = open
-                                       open.Close()
-                                   End If
-                               End Sub
-        timer.Start()
-        Try
-            Answering(action)
-        Finally
-            timer.Dispose()
-        End Try
+        WithDialog(Of T)(action, Sub(open) seen = open)
         Assert.NotNull(seen)
         Return seen
     End Function
 
-    ''' <summary>
-    ''' Runs an action that shows a file dialog (Mono's file dialog form) and accepts it with the
-    ''' given file name, or with the name the program put there when none is given.
-    ''' </summary>
-    Private Sub AcceptingFile(ByVal action As Action, ByVal fileName As String)
-        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType.Name = "DialogForm")
-                                   If box Is Nothing Then Exit Sub
-                                   timer.Stop()
-                                   Dim dialog = CType(box.GetType.GetField("owner", flags).GetValue(box), FileDialog)
-                                   If fileName <> "" Then CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = fileName
-                                   CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Dispose()
-        End Try
-    End Sub
 
 #End Region
 

@@ -14,4 +14,15 @@ Public Module TestDatabase
         Call New clsConnection().Connect(Server, name, "", "")
         Return name
     End Function
+
+    ''' <summary>A gas row on a sizing, with the gas table's properties.</summary>
+    Public Sub AddGas(ByVal sizingID As Integer, ByVal name As String, ByVal amount As Single)
+        Dim gas As New clstblGases
+        gas.Retrieve(name)
+        Dim row As New clstblSizingGases
+        row.Create()
+        row.SizingID = sizingID : row.ID = 99 : row.GasName = name : row.GasAmount = amount
+        row.SpecificGravity = gas.SpecificGravity : row.KValue = gas.KValue : row.MolecularWeight = gas.MolecularWeight
+        row.Save()
+    End Sub
 End Module

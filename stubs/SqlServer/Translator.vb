@@ -96,36 +96,11 @@ Friend Module Translator
                 End If
             ElseIf c = "'"c OrElse ((c = "N"c OrElse c = "n"c) AndAlso nx = "'"c) Then
                 If c <> "'"c Then i += 1
-                Dim sb As New StringBuilder
-                i += 1
-                While i < n
-                    If s(i) = "'"c Then
-                        If i + 1 < n AndAlso s(i + 1) = "'"c Then
-                            sb.Append("'"c) : i += 2
-                        Else
-                            i += 1 : Exit While
-                        End If
-                    Else
-                        sb.Append(s(i)) : i += 1
-                    End If
-                End While
-                list.Add(New Tok(TK.Str, Quote(sb.ToString), sb.ToString))
+                Dim text = ReadDelimited(s, i, "'"c)
+                list.Add(New Tok(TK.Str, Quote(text), text))
             ElseIf c = "["c OrElse c = """"c Then
-                Dim close = If(c = "["c, "]"c, """"c)
-                Dim sb As New StringBuilder
-                i += 1
-                While i < n
-                    If s(i) = close Then
-                        If i + 1 < n AndAlso s(i + 1) = close Then
-                            sb.Append(close) : i += 2
-                        Else
-                            i += 1 : Exit While
-                        End If
-                    Else
-                        sb.Append(s(i)) : i += 1
-                    End If
-                End While
-                list.Add(New Tok(TK.Name, "[" & sb.ToString & "]", sb.ToString))
+                Dim text = ReadDelimited(s, i, If(c = "["c, "]"c, """"c))
+                list.Add(New Tok(TK.Name, "[" & text & "]", text))
             ElseIf c = "@"c Then
                 i += If(nx = "@"c, 2, 1)
                 While i < n AndAlso (Char.IsLetterOrDigit(s(i)) OrElse "_$#@".IndexOf(s(i)) >= 0) : i += 1 : End While
@@ -255,6 +230,27 @@ Friend Module Translator
     End Function
 
     ' Parenthesis depth of each token; "(" and ")" count as outside.
+    ''' <summary>
+    ''' The text after the opening delimiter at i up to the closing one, a doubled closing delimiter
+    ''' standing for itself; i is left after the closing delimiter.
+    ''' </summary>
+    Private Function ReadDelimited(ByVal s As String, ByRef i As Integer, ByVal close As Char) As String
+        Dim sb As New StringBuilder
+        i += 1
+        While i < s.Length
+            If s(i) = close Then
+                If i + 1 < s.Length AndAlso s(i + 1) = close Then
+                    sb.Append(close) : i += 2
+                Else
+                    i += 1 : Exit While
+                End If
+            Else
+                sb.Append(s(i)) : i += 1
+            End If
+        End While
+        Return sb.ToString
+    End Function
+
     Private Function Depths(ByVal toks As List(Of Tok)) As Integer()
         Dim d(toks.Count - 1) As Integer, level = 0
         For i = 0 To toks.Count - 1
