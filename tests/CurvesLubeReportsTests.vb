@@ -366,6 +366,8 @@ Public Class CurvesLubeReportsTests
                                        Assert.Equal("3", Find(Of TextBox)(lube, "txtMultiplier").Text)
                                        Assert.Equal("0.94", Find(Of TextBox)(lube, "txtPintsHr1").Text)
                                        Assert.Empty(Answering(Sub() Find(Of Button)(lube, "btnPrint").PerformClick()))
+                                       Find(Of RadioButton)(lube, "rdoMetric").PerformClick()
+                                       Assert.Equal("0.445", Find(Of TextBox)(lube, "txtPintsHr1").Text)
                                    End Sub)
             Dim report = Previewed().Single
             Assert.Equal("LubeSheet", report.Name)

@@ -125,6 +125,9 @@ Public Class GasAnalysisTests
     Public Sub AddsACommonMixtureInPlaceOfTheGases()
         Dim form = Open(NewSizing())
         Try
+            ' A single gas chosen before: opening the mixtures list clears it.
+            Find(Of ComboBox)(form, "cboGasDescription").SelectedValue = "Carbon Dioxide"
+            Raise(Find(Of ComboBox)(form, "cboCommonMixtures"), "OnDropDown", EventArgs.Empty)
             Find(Of ComboBox)(form, "cboCommonMixtures").SelectedValue = "Natural Gas"
             Click(form, "btnAdd")
             Assert.Equal({"Methane", "Ethane", "Propane", "Carbon Dioxide", "Nitrogen"}, Names(form))

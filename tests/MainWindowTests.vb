@@ -142,12 +142,18 @@ Public Class MainWindowTests
         Dim gas As New clstblSizingGases
         gas.Create() : gas.SizingID = sizing.SizingID : gas.GasName = "Methane" : gas.GasAmount = 87.5 : gas.Save()
         Dim main = NewMain(source)
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
         Try
             Answering(Sub() main.Show())
             Dim messages As List(Of String) = Nothing
             WithModal(Of Form)(Sub() messages = Answering(Sub() Item(main, "ExportToolStripMenuItem").PerformClick()),
-                               Sub(dialog) If dialog.Text = "Browse For Folder" Then CType(dialog.AcceptButton, Button).PerformClick())
+                               Sub(dialog)
+                                   If dialog.Text <> "Browse For Folder" Then Return
+                                   CType(dialog.GetType.GetField("owner", Flags).GetValue(dialog), FolderBrowserDialog).SelectedPath = folder
+                                   CType(dialog.AcceptButton, Button).PerformClick()
+                               End Sub)
             Assert.Equal({"Export Complete!"}, messages)
+            File.Copy(Path.Combine(folder, "telvirex.rfdb"), Path.Combine("C:\TelviRex", "telvirex.rfdb"), True)
 
             SetDatabase(main, UseNewDatabase())
             Assert.Equal({"Import Complete!"}, Answering(Sub() Item(main, "ImportToolStripMenuItem").PerformClick()))
@@ -164,7 +170,8 @@ Public Class MainWindowTests
             Assert.Equal(87.5, CDbl(gases.Rows.Cast(Of DataRow).Single()("GasAmount")))
         Finally
             main.Close()
-            File.Delete("C:\Telvirex\telvirex.rfdb")
+            File.Delete(Path.Combine("C:\TelviRex", "telvirex.rfdb"))
+            Directory.Delete(folder, True)
         End Try
     End Sub
 
@@ -173,7 +180,7 @@ Public Class MainWindowTests
         Dim main = NewMain()
         Try
             Answering(Sub() main.Show())
-            File.Delete("C:\Telvirex\telvirex.rfdb")
+            File.Delete(Path.Combine("C:\TelviRex", "telvirex.rfdb"))
             Dim messages = Answering(Sub() Item(main, "ImportToolStripMenuItem").PerformClick())
             Assert.StartsWith("Export file not found", messages.Single)
         Finally

@@ -124,6 +124,15 @@ Public Class SizingTests
         Assert.Equal({1028}, WarningNumbers(f.lstWarnings))
         Assert.Equal("SAE 20 (ISO VG 32-68)", f.txtOilGrade.Text)
         Assert.Equal(2, row.Multiplier)
+
+        ' V-belt, 10 in sheave on top: the belt pull adds to the shaft stress; the port angle stays.
+        Dim directDriveStress = gdblShaftStress
+        f.rdoDriveVBelt.Checked = True
+        f.txtSheaveDiameter.Text = "10"
+        f.cboDriveSide.SelectedValue = 2
+        Assert.Empty(Recalc(f))
+        Assert.Equal({"4CC", "120"}, {f.cboModel.Text, f.cboPortAngle.Text})
+        Assert.True(gdblShaftStress > directDriveStress)
     End Sub
 
     <Fact>
@@ -163,6 +172,11 @@ Public Class SizingTests
         f.btnLockModel1.PerformClick()
         f.btnLockSpeed1.PerformClick()
         Assert.Equal({Color.DarkGray, Color.DarkGray}, {f.txtSpeedS1.BackColor, f.txtSpeedS2.BackColor})
+
+        ' A stage's metric unit set converts its achieved flow, ACFM to m3/hr.
+        Dim acfm = CDbl(f.lblActInletVolumeS1.Text)
+        Pick(f.cboUomS1, New clstblUOMs().RetrieveDT().Select("Description LIKE 'International*'")(0)("UOMID"))
+        Assert.Equal(1.699, CDbl(f.lblActInletVolumeS1.Text) / acfm, 2)
 
         Assert.Single(Answering(Sub() f.CToolStripMenuItem.PerformClick(), DialogResult.Yes))
         Assert.Equal({"Cvt to Multi", "100"}, {f.CToolStripMenuItem.Text, f.txtDischgPressure.Text})

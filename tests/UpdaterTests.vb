@@ -73,6 +73,7 @@ Public Class UpdaterTests
             t.Join()
             If failure IsNot Nothing Then Throw failure
             Assert.All(Payload, Sub(name) Assert.False(File.Exists(Path.Combine(Application.StartupPath, name))))
+            Assert.False(File.Exists(Path.Combine(Application.StartupPath, "EvvaFen.Update.resources")))
             Return messages
         Finally
             For Each name As String In Payload

@@ -12,10 +12,12 @@ Namespace Global.SelbeBex.GardeLia
     Public Class ResourceManager
 
         ''' <summary>
-        ''' Writes every resource embedded in asm to Application.StartupPath, named as the resource.
+        ''' Writes the files embedded in asm to Application.StartupPath, named as the resource; the
+        ''' forms' own .resources are not files to write.
         ''' </summary>
         Public Sub WriteResourceToFile(ByVal asm As Assembly)
             For Each resName As String In asm.GetManifestResourceNames
+                If resName.EndsWith(".resources") Then Continue For
                 Using res As Stream = asm.GetManifestResourceStream(resName)
                     Using fs As New FileStream(Path.Combine(Application.StartupPath, resName), FileMode.Create)
                         res.CopyTo(fs)

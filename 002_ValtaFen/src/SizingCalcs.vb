@@ -1502,7 +1502,7 @@ Fin1:
                     gnSheave2EndDist = mnSheave2EndDist1
                     giBeltDriveSide = miBeltDriveSide1
                     gnPortAngle = mnPortAngle1
-                Else
+                ElseIf piStage = 2 Then
                     gnHubWidth = mnHubWidth2
                     gnSheaveDia = mnSheaveDia2
                     gnSheave2EndDist = mnSheave2EndDist2

@@ -1050,6 +1050,7 @@ Public Class frmGasAnalysis
         ' Opening one list clears the other; btnAdd checks the single gas first, so a stale gas
         ' selection would otherwise win over a mixture.
         cboGasDescription.SelectedIndex = -1
+        cboGasDescription.SelectedIndex = -1
 
     End Sub
 

@@ -278,10 +278,12 @@ Public Class frmLube
             OilRings1Calc = 0
         End If
         ' Hourly total is compressor plus rings, and daily is that times 24. For example 0.5 +
-        ' 0.25 = 0.75 per hour, or 18 per day. The units are pints or liters, following
-        ' OilConsumptionUOM.
-        txtPintsHr1.Text = RoundIt((clsSizing.OilConsumption + clsSizing.OilConsumptionFR), 3)
-        txtPintsDay1.Text = RoundIt(((clsSizing.OilConsumption + clsSizing.OilConsumptionFR)) * 24, 2)
+        ' 0.25 = 0.75 per hour, or 18 per day. Pints are stored; any OilConsumptionUOM other
+        ' than 1 shows liters, at 0.4731765 liters per pint.
+        Dim dblUnitFactor As Double = 1
+        If clsSizing.OilConsumptionUOM <> 1 Then dblUnitFactor = 0.4731765
+        txtPintsHr1.Text = RoundIt((clsSizing.OilConsumption + clsSizing.OilConsumptionFR) * dblUnitFactor, 3)
+        txtPintsDay1.Text = RoundIt(((clsSizing.OilConsumption + clsSizing.OilConsumptionFR)) * dblUnitFactor * 24, 2)
         ' Here any unit other than 1 selects Metric.
         If clsSizing.OilConsumptionUOM = 1 Then
             rdoStandard.Checked = True
@@ -300,8 +302,8 @@ Public Class frmLube
             Else
                 OilRings2Calc = 0
             End If
-            txtPintsHr2.Text = RoundIt(clsSizing2.OilConsumption + clsSizing2.OilConsumptionFR, 3)
-            txtPintsDay2.Text = RoundIt((clsSizing2.OilConsumption + clsSizing2.OilConsumptionFR) * 24, 2)
+            txtPintsHr2.Text = RoundIt((clsSizing2.OilConsumption + clsSizing2.OilConsumptionFR) * dblUnitFactor, 3)
+            txtPintsDay2.Text = RoundIt((clsSizing2.OilConsumption + clsSizing2.OilConsumptionFR) * dblUnitFactor * 24, 2)
             txt14000Compressor2.Text = RoundIt(oilstage2Calc, 0)
             txt14000Rings2.Text = RoundIt(OilRings2Calc, 0)
         End If

@@ -237,7 +237,7 @@ Partial Public Class frmSizing
         intOldInletTempUOM1 = cboInletTempUOMS1.SelectedValue         '1
         intOldInletPresUOM1 = cboInletPressureUOMS1.SelectedValue
         intOldDischgPresUOM1 = cboDischgPressureUOMS1.SelectedValue
-        intOldVolumeUOM1 = cboActInletVolumeUOMS1.SelectedValue                                         '4
+        intOldActVolumeUOM1 = cboActInletVolumeUOMS1.SelectedValue                                         '4
         intOldRequiredHPUOM1 = cboRequiredHPUOMS1.SelectedValue
         intOldDischargeTempUOM1 = cboDischgTempUOMS1.SelectedValue
         intOldJacketHeatUOM1 = cboJacketHeatUOMS1.SelectedValue
@@ -286,7 +286,7 @@ Partial Public Class frmSizing
         intOldInletTempUOM2 = cboInletTempUOMS2.SelectedValue         '1
         intOldInletPresUOM2 = cboInletPressureUOMS2.SelectedValue
         intOldDischgPresUOM2 = cboDischgPressureUOMS2.SelectedValue
-        intOldVolumeUOM2 = cboActInletVolumeUOMS2.SelectedValue                                         '4
+        intOldActVolumeUOM2 = cboActInletVolumeUOMS2.SelectedValue                                         '4
         intOldRequiredHPUOM2 = cboRequiredHPUOMS2.SelectedValue
         intOldDischargeTempUOM2 = cboDischgTempUOMS2.SelectedValue
         intOldJacketHeatUOM2 = cboJacketHeatUOMS2.SelectedValue

@@ -54,6 +54,7 @@ Partial Class mdiParent
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1041, 24)
         Me.MenuStrip1.TabIndex = 2
+        Me.MenuStrip1.ShowItemToolTips = True
         Me.MenuStrip1.Text = "MenuStrip1"
         '
         'FileToolStripMenuItem

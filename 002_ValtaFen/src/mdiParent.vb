@@ -184,22 +184,22 @@ Public Class mdiParent
         dt = tblSizingPerformanceCurve.RetrieveDT
         dt.TableName = "tblSizingPerformanceCurve"
         ds.Tables.Add(dt)
-        FolderBrowserDialog1.SelectedPath = "C:\Telvirex"
+        FolderBrowserDialog1.SelectedPath = "C:\TelviRex"
         If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
-            ds.WriteXml(FolderBrowserDialog1.SelectedPath & "\telvirex.rfdb", XmlWriteMode.WriteSchema)
+            ds.WriteXml(IO.Path.Combine(FolderBrowserDialog1.SelectedPath, "telvirex.rfdb"), XmlWriteMode.WriteSchema)
             MessageBox.Show("Export Complete!")
         End If
 
     End Sub
 
     Private Sub ImportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportToolStripMenuItem.Click
-        If Not File.Exists("C:\Telvirex\telvirex.rfdb") Then
+        If Not File.Exists(IO.Path.Combine("C:\TelviRex", "telvirex.rfdb")) Then
             MessageBox.Show("Export file not found, please make sure that telvirex.rfdb is in the c:\telvirex folder.")
             Return
         End If
 
         Dim ds As New DataSet
-        ds.ReadXml("C:\Telvirex\telvirex.rfdb")
+        ds.ReadXml(New StringReader(File.ReadAllText(IO.Path.Combine("C:\TelviRex", "telvirex.rfdb"))))
         ConnectDB()
         For Each dt As DataTable In ds.Tables
             CopyTable(dt)
