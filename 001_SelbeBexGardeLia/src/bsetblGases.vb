@@ -284,6 +284,7 @@ Public MustInherit Class bsetblGases
     Dim strSQL As String
 
     mbolNew = False
+    mbolDirty = False
 
     NewConnection()
     Clear()
@@ -337,7 +338,7 @@ Public MustInherit Class bsetblGases
 
   Public Sub MoveFirst()
 
-    mbolEOF = False
+    mbolEOF = (DT.Rows.Count = 0)
     Row = 0
     SetProperties()
 
