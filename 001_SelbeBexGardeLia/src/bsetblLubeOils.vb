@@ -202,6 +202,7 @@ Public MustInherit Class bsetblLubeOils
     Clear()
     strSQL = "Select * from tblLubeOils"
     DT = gDB.CreateDT(strSQL)
+    mbolDirty = False
 
     If DT.Rows.Count > 0 Then
       Row = 0
