@@ -1047,10 +1047,10 @@ Public MustInherit Class bsetblModels
 
         Dim strSQL As String
         RetrieveAll = False
-        ' Unlike Retrieve, RetrieveWhere and RetrieveFrom, this method resets only the new flag.
-        ' The dirty flag keeps its earlier value even though the fields are reloaded from the
-        ' first row.
+        ' Like Retrieve, RetrieveWhere and RetrieveFrom, this method resets both the new and the
+        ' dirty flag, since the fields are reloaded from the first row.
         mbolNew = (0 = 1)
+        mbolDirty = (0 = 1)
         NewConnection()
         Me.Clear()
         strSQL = "Select * from tblModels"
@@ -1101,12 +1101,12 @@ Public MustInherit Class bsetblModels
     End Sub
 
     ''' <summary>
-    ''' Sets Row to 0 and EOF to False without checking the row count. On an empty table the fields
+    ''' Sets Row to 0, and EOF to False only when the table has rows. On an empty table the fields
     ''' keep their values because of the error handling in SetProperties.
     ''' </summary>
     Public Sub MoveFirst()
 
-        mbolEOF = False
+        mbolEOF = (DT.Rows.Count = 0)
         Row = 0
         Call SetProperties()
 
@@ -1133,8 +1133,8 @@ Public MustInherit Class bsetblModels
     ''' </summary>
     Public Sub MoveBack()
 
-        ' With fewer than two rows loaded, the only effect is that EOF becomes True.
-        If DT.Rows.Count > 1 Then
+        ' On the first row, or with no row loaded, the only effect is that EOF becomes True.
+        If Row > 0 Then
             Row = Row - 1
             Call SetProperties()
         Else
