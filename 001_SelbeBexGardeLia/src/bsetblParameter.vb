@@ -135,6 +135,7 @@ Public MustInherit Class bsetblParameter
     Public Function RetrieveAll() As Boolean
         RetrieveAll = False
         mbolNew = False
+        mbolDirty = False
         NewConnection()
         Clear()
 
