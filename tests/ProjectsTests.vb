@@ -165,6 +165,8 @@ Public Class ProjectsTests
         Find(Of TextBox)(projects, "txtID").Text = "10"
         Assert.Empty(Answering(Sub() Find(Of Button)(projects, "btnAdd").PerformClick()))
         Assert.Equal(1, Count("select * from tblProposals where Year = 2025 and SalesOffice = 'A' and ID = 10 and EnteredDate is not null"))
+        ' Dates not given keep the 1900 that stands for none, not 2000.
+        Assert.Equal(1, Count("select * from tblProposals where ID = 10 and QuoteDate = '01/01/1900'"))
         Assert.Equal("CustomerName", Grid(projects).CurrentCell.OwningColumn.Name)
         Find(Of TextBox)(projects, "txtSalesOffice").Text = "a"
         Assert.Equal({"This Year, Type, and ID have already be used, please update one of the fields."},

@@ -1,4 +1,5 @@
 Imports System.Data.SqlServerCe
+Imports System.Globalization
 
 ''' <summary>
 ''' Base class holding one row of tblProposals in its properties, plus a cursor over the rows
@@ -708,12 +709,12 @@ Public MustInherit Class bsetblProposals
                 strSQL = strSQL & gDB.FixSql(mstrPrimaryEngineer, "") & ", "
                 strSQL = strSQL & gDB.FixSql(mstrSecondEngineer, "") & ", "
                 strSQL = strSQL & gDB.FixSql(mstrThirdEngineer, "") & ", "
-                strSQL = strSQL & gDB.FixSql(mdteRFQReceivedDate.ToString("MM/dd/yy"), "") & ", "
-                strSQL = strSQL & gDB.FixSql(mdteEnteredDate.ToString("MM/dd/yy"), "") & ", "
-                strSQL = strSQL & gDB.FixSql(mdteQuoteDueDate.ToString("MM/dd/yy"), "") & ", "
-                strSQL = strSQL & gDB.FixSql(mdteQuoteDate.ToString("MM/dd/yy"), "") & ", "
-                strSQL = strSQL & gDB.FixSql(mdteLastUpdatedDate.ToString("MM/dd/yy"), "") & ", "
-                strSQL = strSQL & gDB.FixSql(mdteOrderDate.ToString("MM/dd/yy"), "") & ", "
+                strSQL = strSQL & gDB.FixSql(mdteRFQReceivedDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
+                strSQL = strSQL & gDB.FixSql(mdteEnteredDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
+                strSQL = strSQL & gDB.FixSql(mdteQuoteDueDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
+                strSQL = strSQL & gDB.FixSql(mdteQuoteDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
+                strSQL = strSQL & gDB.FixSql(mdteLastUpdatedDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
+                strSQL = strSQL & gDB.FixSql(mdteOrderDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
                 strSQL = strSQL & gDB.FixSql(mbolSecrecyAgreement, "") & ", "
                 strSQL = strSQL & gDB.FixSql(mstrStatus, "") & ", "
                 strSQL = strSQL & gDB.FixSql(mstrSerialNumber, "") & ")"
@@ -736,12 +737,12 @@ Public MustInherit Class bsetblProposals
                 strSQL = strSQL & "[PrimaryEngineer] = " & gDB.FixSql(mstrPrimaryEngineer, "") & ", "
                 strSQL = strSQL & "[SecondEngineer] = " & gDB.FixSql(mstrSecondEngineer, "") & ", "
                 strSQL = strSQL & "[ThirdEngineer] = " & gDB.FixSql(mstrThirdEngineer, "") & ", "
-                strSQL = strSQL & "[RFQReceivedDate] = " & gDB.FixSql(mdteRFQReceivedDate.ToString("MM/dd/yy"), "") & ", "
-                strSQL = strSQL & "[EnteredDate] = " & gDB.FixSql(mdteEnteredDate.ToString("MM/dd/yy"), "") & ", "
-                strSQL = strSQL & "[QuoteDueDate] = " & gDB.FixSql(mdteQuoteDueDate.ToString("MM/dd/yy"), "") & ", "
-                strSQL = strSQL & "[QuoteDate] = " & gDB.FixSql(mdteQuoteDate.ToString("MM/dd/yy"), "") & ", "
-                strSQL = strSQL & "[LastUpdatedDate] = " & gDB.FixSql(mdteLastUpdatedDate.ToString("MM/dd/yy"), "") & ", "
-                strSQL = strSQL & "[OrderDate] = " & gDB.FixSql(mdteOrderDate.ToString("MM/dd/yy"), "") & ", "
+                strSQL = strSQL & "[RFQReceivedDate] = " & gDB.FixSql(mdteRFQReceivedDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
+                strSQL = strSQL & "[EnteredDate] = " & gDB.FixSql(mdteEnteredDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
+                strSQL = strSQL & "[QuoteDueDate] = " & gDB.FixSql(mdteQuoteDueDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
+                strSQL = strSQL & "[QuoteDate] = " & gDB.FixSql(mdteQuoteDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
+                strSQL = strSQL & "[LastUpdatedDate] = " & gDB.FixSql(mdteLastUpdatedDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
+                strSQL = strSQL & "[OrderDate] = " & gDB.FixSql(mdteOrderDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture), "") & ", "
                 strSQL = strSQL & "[SecrecyAgreement] = " & gDB.FixSql(mbolSecrecyAgreement, "") & ", "
                 strSQL = strSQL & "[Status] = " & gDB.FixSql(mstrStatus, "") & ", "
                 strSQL = strSQL & "[SerialNumber] = " & gDB.FixSql(mstrSerialNumber, "")
