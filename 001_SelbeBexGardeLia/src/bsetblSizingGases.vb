@@ -356,7 +356,7 @@ Public MustInherit Class bsetblSizingGases
 		' ************************************************************
 		' Move to the first record in the recordset.
 		' ************************************************************
-		mbolEOF = False
+		mbolEOF = (DT.Rows.Count = 0)
 		Row = 0
 		SetProperties()
 
