@@ -312,6 +312,7 @@ Public MustInherit Class bsetblSizingPerformanceCurve
         ' Retrieves all rows from table
         ' ---------------------------------------------------
         mbolNew = False
+        mbolDirty = False
         NewConnection()
         Clear()
 
@@ -362,7 +363,7 @@ Public MustInherit Class bsetblSizingPerformanceCurve
     ''' Reloads the fields from the first row, discarding any unsaved edits to the current row.
     ''' </summary>
     Public Sub MoveFirst()
-        mbolEOF = False
+        mbolEOF = (DT.Rows.Count = 0)
         Row = 0
         SetProperties()
     End Sub
