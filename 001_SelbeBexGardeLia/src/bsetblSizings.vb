@@ -1539,7 +1539,7 @@ Public MustInherit Class bsetblSizings
                 strSQL = strSQL & mintInletTempUOM & ", "
                 strSQL = strSQL & mdblCoolingWaterTemp.ToString.Replace(",", ".") & ", "
                 strSQL = strSQL & mintCoolingWaterTempUOM & ", "
-                strSQL = strSQL & mdblInletPres & ", "
+                strSQL = strSQL & mdblInletPres.ToString.Replace(",", ".") & ", "
                 strSQL = strSQL & mintInletPresUOM & ", "
                 strSQL = strSQL & mintInletPresType & ", "
                 strSQL = strSQL & mdblDischgPres.ToString.Replace(",", ".") & ", "
