@@ -230,11 +230,11 @@ Public MustInherit Class bsetblWarnings
   End Sub
 
   ''' <summary>
-  ''' EOF is cleared without checking the row count. A following MoveNext sets EOF when no further
+  ''' EOF is set when the table holds no rows. A following MoveNext sets EOF when no further
   ''' row exists.
   ''' </summary>
   Public Sub MoveFirst()
-      mbolEOF = False
+      mbolEOF = (DT.Rows.Count = 0)
       Row = 0
       SetProperties()
   End Sub
