@@ -210,9 +210,10 @@ Public Class clsDb
 
     Public Property Connection() As IDbConnection
         Get
-            ' Each get returns a new, unopened connection built from the globals, not the stored
-            ' _Connection.
-            Return CreateDatabaseConnection()
+            ' Returns the stored _Connection, building an unopened one from the globals if none
+            ' is set yet.
+            If _Connection Is Nothing Then _Connection = CreateDatabaseConnection()
+            Return _Connection
         End Get
         Set(ByVal Value As IDbConnection)
 
@@ -232,9 +233,7 @@ Public Class clsDb
         Try
 
             OpenDatabaseConnection()
-            ' The command is built without _Transaction, so it does not take part in
-            ' DatabaseTransaction.
-            _da.SelectCommand = CType(CreateDatabaseCommand(SQLString, _Connection), SqlClient.SqlCommand)
+            _da.SelectCommand = CType(CreateDatabaseCommand(SQLString, _Connection, _Transaction), SqlClient.SqlCommand)
             _da.Fill(_dt)
 
             _AffectedRows = _dt.Rows.Count()
@@ -251,8 +250,8 @@ Public Class clsDb
         Finally
 
             ' The connection is closed after every call, including one supplied through
-            ' SetDatabaseConnection.
-            CloseConnection()
+            ' SetDatabaseConnection, unless a transaction is in use.
+            If _Transaction Is Nothing Then CloseConnection()
 
         End Try
 
@@ -263,7 +262,7 @@ Public Class clsDb
         Try
 
             OpenDatabaseConnection()
-            Dim _cmd As IDbCommand = CreateDatabaseCommand(SQLString, _Connection)
+            Dim _cmd As IDbCommand = CreateDatabaseCommand(SQLString, _Connection, _Transaction)
 
             If Not SQLParameters Is Nothing Then
 
@@ -282,7 +281,7 @@ Public Class clsDb
 
             ' @@IDENTITY is the last identity in the session, including ones set by triggers. This
             ' only works because the connection is still open from the insert, and it is closed
-            ' afterwards in Finally.
+            ' afterwards in Finally unless a transaction is in use.
             If SQLString.StartsWith("Insert") Then _Identity = GetIdentity()
 
             Return _AffectedRows
@@ -295,7 +294,7 @@ Public Class clsDb
 
         Finally
 
-            CloseConnection()
+            If _Transaction Is Nothing Then CloseConnection()
 
         End Try
 
@@ -314,7 +313,7 @@ Public Class clsDb
         Try
 
             OpenDatabaseConnection()
-            Dim _conm As IDbCommand = CreateDatabaseCommand(SQLString, _Connection)
+            Dim _conm As IDbCommand = CreateDatabaseCommand(SQLString, _Connection, _Transaction)
             _LastSqlStatement = SQLString
             Dim theScaler As Object = _conm.ExecuteScalar
             Return theScaler
@@ -325,7 +324,7 @@ Public Class clsDb
 
         Finally
 
-            _Connection.Close()
+            If _Transaction Is Nothing Then _Connection.Close()
 
         End Try
 
@@ -407,10 +406,10 @@ Public Class clsDb
                 Return CStr(CLng(theValue))
 
             Case "System.Decimal"
-                Return CStr(CDec(theValue))
+                Return CDec(theValue).ToString(System.Globalization.CultureInfo.InvariantCulture)
 
             Case "System.Double"
-                Return CStr(CDbl(theValue))
+                Return CDbl(theValue).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
 
             Case "System.Boolean"
                 If theValue = True Then
@@ -424,7 +423,7 @@ Public Class clsDb
                 If theValue = CDate("1900-01-01") Then
                     Return "NULL"
                 Else
-                    Return "'" & CStr(CDate(theValue)) & "'"
+                    Return "'" & CDate(theValue).ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "'"
                 End If
 
             Case "System.Char", "System.String", "String"
