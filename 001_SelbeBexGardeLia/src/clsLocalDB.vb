@@ -3,13 +3,15 @@ Imports System.Data.SqlServerCe
 
 ''' <summary>
 ''' Helper for a SQL Server database. Every query method opens the shared connection if needed and
-''' closes it again in its Finally block, so the connection is only open while a call runs.
+''' closes it again in its Finally block, unless a transaction is still active on it.
 ''' </summary>
 Public Class clsLocalDb
     Private _Host As String = "DEVLAPTOP\MITATIX"
     Private _Database As String = "mitatix"
     Private _Username As String = "appuser"
     Private _Password As String = "<password>"
+    Private _HostSet As Boolean
+    Private _DatabaseSet As Boolean
 
     Private _Connection As IDbConnection
     Private _Transaction As IDbTransaction
@@ -21,7 +23,7 @@ Public Class clsLocalDb
     'This is for when we want to enlist in a global transaction passed from a calling routine.
     Public Sub SetDatabaseConnection(ByRef myConnection As IDbConnection)
         ' The caller's connection object is stored as is, so the Finally blocks below also close
-        ' the caller's connection after each call.
+        ' the caller's connection after each call, unless a DatabaseTransaction is still active.
         _Connection = myConnection
     End Sub
 
@@ -41,11 +43,11 @@ Public Class clsLocalDb
         Return New SqlConnection(argConnectionString)
     End Function
     Public Function CreateDatabaseConnection() As IDbConnection
-        ' This uses the gHost and gDatabase globals, not the Host and Database properties.
+        ' This uses the Host and Database properties once set, otherwise the gHost and gDatabase globals.
         ' AttachDBFileName expects a database file path, and Integrated Security signs in with the
         ' current Windows account.
-        Return CreateDatabaseConnection("Data Source=" & gHost & ";AttachDBFileName=" & _
-                                        gDatabase & ";Integrated Security=true;")
+        Return CreateDatabaseConnection("Data Source=" & If(_HostSet, _Host, gHost) & ";AttachDBFileName=" & _
+                                        If(_DatabaseSet, _Database, gDatabase) & ";Integrated Security=true;")
     End Function
 
     Public Function CreateDataAdapter() As IDbDataAdapter
@@ -109,12 +111,14 @@ Public Class clsLocalDb
     Public WriteOnly Property Host As String
         Set(ByVal value As String)
             _Host = value
+            _HostSet = True
         End Set
     End Property
 
     Public WriteOnly Property Database As String
         Set(ByVal value As String)
             _Database = value
+            _DatabaseSet = True
         End Set
     End Property
 
@@ -132,8 +136,8 @@ Public Class clsLocalDb
 
     Public Property Connection As IDbConnection
         Get
-            ' Each read returns a new, unopened connection built from the globals, not the stored
-            ' _Connection.
+            ' Returns the stored _Connection; if none is stored, a new, unopened connection.
+            If _Connection IsNot Nothing Then Return _Connection
             Return CreateDatabaseConnection()
         End Get
         Set(Connection As IDbConnection)
@@ -163,7 +167,7 @@ Public Class clsLocalDb
             ' Wrap a CreateCommand function from the SQL library to isolate the driver dependencies
             ' so that this class is generic.
             '----------------------------------------------------------------------------------------
-            da.SelectCommand = CType(CreateDatabaseCommand(SQLString, _Connection), SqlClient.SqlCommand)
+            da.SelectCommand = CType(CreateDatabaseCommand(SQLString, _Connection, ActiveTransaction()), SqlClient.SqlCommand)
 
             da.Fill(dt)
             ' For a select, AffectedRows holds the number of rows returned.
@@ -188,7 +192,7 @@ Public Class clsLocalDb
 
             'need to test if the connection already exists (opened)
             OpenDatabaseConnection()
-            Dim cmd As IDbCommand = CreateDatabaseCommand(SQLString, _Connection)
+            Dim cmd As IDbCommand = CreateDatabaseCommand(SQLString, _Connection, ActiveTransaction())
 
             '---------------------------------------------------------------------------------------
             ' Wrap a CreateCommand function from the SQL library to isolate the driver dependencies
@@ -225,9 +229,16 @@ Public Class clsLocalDb
         Return ExecuteNonQuery(SQLString, SQLParameters)
     End Function
     Private Function CloseConnection() As Boolean
-        If Not _Connection.State = ConnectionState.Closed Then
+        If Not _Connection.State = ConnectionState.Closed AndAlso ActiveTransaction() Is Nothing Then
             _Connection.Close()
         End If
+    End Function
+    Private Function ActiveTransaction() As IDbTransaction
+        ' A committed or rolled back transaction no longer has a connection.
+        If _Transaction IsNot Nothing AndAlso _Transaction.Connection IsNot Nothing Then
+            Return _Transaction
+        End If
+        Return Nothing
     End Function
     Public Function ExecuteScaler(ByVal SQLString As String)
 
@@ -238,7 +249,7 @@ Public Class clsLocalDb
             '-------------------------------------------------------------------------------
             OpenDatabaseConnection()
 
-            Dim cmd As IDbCommand = CreateDatabaseCommand(SQLString, _Connection)
+            Dim cmd As IDbCommand = CreateDatabaseCommand(SQLString, _Connection, ActiveTransaction())
             _LastSqlStatement = SQLString
             Dim value = cmd.ExecuteScalar()
             Return value
@@ -246,7 +257,7 @@ Public Class clsLocalDb
             Throw New Exception(Err.Description)
 
         Finally
-            _Connection.Close()
+            CloseConnection()
         End Try
 
     End Function
@@ -314,8 +325,8 @@ Public Class clsLocalDb
         ' "System.DBNull" and falls through to Case Else.
         Select Case DataType
             Case "System.Int16", "System.Int32", "System.Int64", "System.Decimal", "System.Double"
-                ' The conversion uses the current culture's number format.
-                Return CType(theValue, String)
+                ' The conversion uses the invariant number format.
+                Return Convert.ToString(theValue, System.Globalization.CultureInfo.InvariantCulture)
             Case "System.Boolean"
                 ' SQL Server converts the quoted '1' or '0' to bit.
                 If theValue = True Then
@@ -328,8 +339,8 @@ Public Class clsLocalDb
                 If theValue = DateVal Then
                     Return "NULL"
                 Else
-                    ' The date text comes from the current culture's default date format.
-                    Return "'" & theValue & "'"
+                    ' The date text uses the ISO 8601 format, independent of culture and server settings.
+                    Return "'" & CDate(theValue).ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'"
                 End If
             Case "System.Char", "System.String", "String"
                 If Len(theValue) = 0 Then Return "''"
