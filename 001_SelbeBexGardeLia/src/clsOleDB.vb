@@ -10,8 +10,8 @@ Public Class clsOleDb
     Private _Password As String
 
     ''' <summary>
-    ''' This one connection is shared by all calls and is created from the globals only when it is
-    ''' Nothing.
+    ''' This one connection is shared by all calls and is created from the properties set, else the
+    ''' globals, only when it is Nothing.
     ''' </summary>
     Private _Connection As OleDbConnection
 
@@ -136,16 +136,22 @@ Public Class clsOleDb
     Private Sub CreateConnection()
         ' A connection that already exists is never replaced, even if the globals change.
         If _Connection Is Nothing Then
-            ' gProvider must not be Nothing. When it is empty, the string names host, catalog and
-            ' credentials. Otherwise gDatabase is used as the Data Source for the given provider.
-            If GlobalDB.gProvider.Length = 0 Then
-                _Connection = New OleDb.OleDbConnection("Data Source=" & gHost & ";initial catalog=" & _
-                                                        gDatabase & ";User ID = " & gUsername & _
-                                                        "; password = " & gPassword)
+            ' Each property that has been set is used in place of its global.
+            Dim providerName As String = If(_Provider, GlobalDB.gProvider)
+            Dim hostName As String = If(_Host, gHost)
+            Dim databaseName As String = If(_Database, gDatabase)
+            Dim userName As String = If(_Username, gUsername)
+            Dim userPassword As String = If(_Password, gPassword)
+            ' The provider must not be Nothing. When it is empty, the string names host, catalog and
+            ' credentials. Otherwise the database is used as the Data Source for the given provider.
+            If providerName.Length = 0 Then
+                _Connection = New OleDb.OleDbConnection("Data Source=" & hostName & ";initial catalog=" & _
+                                                        databaseName & ";User ID = " & userName & _
+                                                        "; password = " & userPassword)
             Else
                 'need to test if the connection already exists (opened)
-                _Connection = New OleDb.OleDbConnection("Provider=" & gProvider & _
-                                                        ";Data Source=" & gDatabase)
+                _Connection = New OleDb.OleDbConnection("Provider=" & providerName & _
+                                                        ";Data Source=" & databaseName)
             End If
         End If
     End Sub
@@ -172,13 +178,14 @@ Public Class clsOleDb
             _LastSqlStatement = SQLString
             ' For inserts the connection is left open so that the @@IDENTITY query runs on the
             ' same connection. ExecuteScaler closes it afterwards.
-            If SQLString.StartsWith("Insert") Then
+            If SQLString.TrimStart().StartsWith("Insert", StringComparison.OrdinalIgnoreCase) Then
                 _Identity = GetIdentity()
             Else
                 CloseConnection()
             End If
             Return _AffectedRows
         Catch
+            If _Connection IsNot Nothing Then _Connection.Close()
             Throw New Exception(Err.Description)
 
         End Try
@@ -275,7 +282,7 @@ Public Class clsOleDb
         If DataType = "" Then DataType = theValue.GetType.ToString
         Select Case DataType
             Case "System.Int16", "System.Int32", "System.Int64", "System.Decimal", "System.Double"
-                Return CType(theValue, String)
+                Return Convert.ToString(theValue, System.Globalization.CultureInfo.InvariantCulture)
             Case "System.Boolean"
                 ' Unlike the quoted form in clsLocalDb, 1 and 0 are written unquoted.
                 If theValue = True Then Return "1" Else Return "0"
@@ -284,8 +291,8 @@ Public Class clsOleDb
                     Return "NULL"
                 Else
                     ' # delimiters are the Jet/Access date literal form. The text between them
-                    ' comes from the current culture's date format.
-                    Return "#" & theValue & "#"
+                    ' is written month first, independent of the current culture.
+                    Return "#" & CDate(theValue).ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#"
                 End If
             Case "System.Char", "System.String"
                 If Len(theValue) = 0 Then Return "''"
