@@ -73,7 +73,9 @@ Partial Public Class clstblSizings
             ' Stage of a second-stage row is the first-stage SizingID. Find returns Nothing when
             ' no first-stage row of this proposal has that id.
             findRow = dt1.Rows.Find(dr("Stage"))
-            findRow("Model2") = dr("Model")
+            If findRow IsNot Nothing Then
+                findRow("Model2") = dr("Model")
+            End If
             ' Accepting after each fill leaves the returned table with no pending changes.
             dt1.AcceptChanges()
         Next
