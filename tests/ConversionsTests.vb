@@ -15,7 +15,7 @@ Public Class ConversionsTests
         Assert.Equal(1512, EnergyConvert(100, UOMEnergy.BtuMin, UOMEnergy.KcalHr))
         Assert.Equal(37.9, FlowConvert(10, UOMFlow.GPM, UOMFlow.LPM))
         Assert.Equal(74.6, CDbl(PowerConvert(100, UOMPower.HP, UOMPower.KW)))
-        Assert.Equal(50, CDbl(TorqueConvert(50, 1, 2)))
+        Assert.Equal(67.8, CDbl(TorqueConvert(50, 1, 2)))
         Assert.Equal(1400D, DropsPerMinuteConvert(6, UOMOilConsumption.Standard, 1))
         Assert.Equal(3, RoundIt(2.5))
         Assert.Equal(262.6, RoundIt(CalculateOperationTorque(50, 0, 1000, 1), 1))

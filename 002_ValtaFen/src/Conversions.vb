@@ -229,7 +229,8 @@ Module Conversions
 
     ''' <summary>
     ''' The unit IDs compared here are 1 and 2, the same IDs as the GetTorqueUOMDT rows. The value
-    ''' comes back unchanged except for rounding to one decimal.
+    ''' is multiplied by 1.3558179483 from lbf-ft to Nm, divided by it from Nm to lbf-ft, and
+    ''' rounded to one decimal.
     ''' </summary>
     Public Function TorqueConvert(ByVal dblTorque As Double, ByVal UOMIn As Integer, ByVal UOMOUt As Integer)
         Dim dblRet As Double
@@ -240,12 +241,12 @@ Module Conversions
                     Case UOMPower.HP
                         dblRet = dblTorque
                     Case UOMPower.KW
-                        dblRet = (dblTorque * 1)
+                        dblRet = (dblTorque * 1.3558179483)
                 End Select
             Case UOMPower.KW
                 Select Case UOMOUt
                     Case UOMPower.HP
-                        dblRet = (dblTorque / 1)
+                        dblRet = (dblTorque / 1.3558179483)
                     Case UOMPower.KW
                         dblRet = dblTorque
                 End Select
