@@ -312,6 +312,7 @@ Public Class frmGasAnalysis
             clsSizingGas.Alternate = clsSizing.Alternate
             clsSizingGas.GasName = cboGasDescription.SelectedValue
 
+            clsSizingGas.MolecularWeight = clsGases.MolecularWeight
             clsSizingGas.SpecificGravity = clsGases.SpecificGravity
             ' A missing molecular weight is derived as SG × 28.96; SG 0.554 gives 16.04.
             If clsSizingGas.MolecularWeight = 0 Then
@@ -362,6 +363,7 @@ Public Class frmGasAnalysis
                 clsSizingGas.Alternate = clsSizing.Alternate
                 clsSizingGas.GasName = clsGasComp.GasName
 
+                clsSizingGas.MolecularWeight = clsGases.MolecularWeight
                 clsSizingGas.SpecificGravity = clsGases.SpecificGravity
                 If clsSizingGas.MolecularWeight = 0 Then
                     clsSizingGas.MolecularWeight = clsSizingGas.SpecificGravity * 28.96
@@ -414,6 +416,7 @@ Public Class frmGasAnalysis
                 If grdGases("GasName", e.RowIndex).Value = "Water Vapor" Then
                     If chkWaterVapor.Checked = True Then
                         MessageBox.Show("You cannot update Mol % when Apply Relative Humidity is checked, change % Saturation instead.")
+                        grdGases(e.ColumnIndex, e.RowIndex).Value = clsSizingGas.GasAmount
                     Else
                         clsSizingGas.GasAmount = CType(grdGases(e.ColumnIndex, e.RowIndex).Value, Single)
                         clsSizingGas.Save()
