@@ -346,6 +346,12 @@ Public Class CurvesLubeReportsTests
     End Sub
 
     <Fact>
+    Public Sub LubeSheetOfAnUncalculatedSizingOnlyAsksForTheSizing()
+        Dim lube As New frmLube With {.SizingID = NewSizing("", 0, 0).SizingID}
+        Assert.Equal("Please complete a sizing prior to opening the Lube Sheet.", Answering(Sub() lube.Show()).First)
+    End Sub
+
+    <Fact>
     Public Sub LubeMenuTakesTheMultiplierFromTheGasListAndPrintsTheLubeSheet()
         Dim form = CalculatedSizingWindow()
         ' A gas of no known multiplier: the sizing keeps the multiplier chosen on the lube form.

@@ -31,10 +31,12 @@ Public Class frmLube
         If clsSizing.EOF Then
             MessageBox.Show("Sizing not found, closing...")
             Me.Close()
+            Return
         End If
         If clsSizing.Model = "" Then
             MessageBox.Show("Please complete a sizing prior to opening the Lube Sheet.")
             Me.Close()
+            Return
         End If
         ' A Stage above zero means a second-stage sizing exists, looked up by the first-stage
         ' sizing ID.
@@ -43,10 +45,12 @@ Public Class frmLube
             If clsSizing2.EOF Then
                 MessageBox.Show("2nd stage sizing not found, closing...")
                 Me.Close()
+                Return
             End If
             If clsSizing2.Model = "" Then
                 MessageBox.Show("Please complete a sizing prior to opening the Lube Sheet.")
                 Me.Close()
+                Return
             End If
         End If
         clsProposal.Retrieve(clsSizing.ProposalID)
