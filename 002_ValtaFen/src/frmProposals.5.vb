@@ -200,7 +200,7 @@ Partial Public Class frmProposals
         Dim strReturn As String = ""
         If argID.Length > 0 Then
             If IsNumeric(argID) Then
-                If CInt(argID) > 32767 Then
+                If CDbl(argID) > 32767 Then
                     strReturn = "ID cannot be larger than 32767."
                 End If
             Else
@@ -231,7 +231,7 @@ Partial Public Class frmProposals
         Dim strReturn As String = ""
         If argYear.Length > 0 Then
             If IsNumeric(argYear) Then
-                If CInt(argYear) > 3000 Then
+                If CDbl(argYear) > 3000 Then
                     strReturn = "Year must be less than 3000."
                 End If
             Else
