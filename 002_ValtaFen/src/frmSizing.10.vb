@@ -290,9 +290,8 @@ Partial Public Class frmSizing
                 Else
                     clsSizing2.SpeedLocked = 0
                 End If
-                ' CType to Double throws on empty or non-numeric port angle text. That exception
-                ' skips the second-stage Save while the first stage is already saved.
-                clsSizing2.PortAngle = CType(cboPortAngleS2.Text, Double)
+                ' The port angle text goes through CheckDecimal, the same as the first stage.
+                clsSizing2.PortAngle = CheckDecimal(cboPortAngleS2.Text)
                 If cboPortAngleS2.BackColor = Color.DarkGray Then
                     clsSizing2.PortAngleLocked = 1
                 Else
