@@ -189,7 +189,7 @@ Partial Public Class frmSizing
             ' Pressure is brought to psia and then to the absolute type, using the atmospheric
             ' pressure box in its own unit.
             p = PressureConvert(p, cboInletPressureUOM2c.SelectedValue, eForcePressureUOM.psia)
-            p = CDbl(PresTypeConvert(p, eForcePresType.Abs, pType, eForcePresType.Abs, CDbl(txtAtmPressure2c.Text), cboAtmPressureUOM2c.SelectedValue))
+            p = CDbl(PresTypeConvert(p, eForcePressureUOM.psia, pType, eForcePresType.Abs, CDbl(txtAtmPressure2c.Text), cboAtmPressureUOM2c.SelectedValue))
             If intOldVolumeUOM > 0 Then
                 txtVolume2c.Text = CStr(RoundIt(VolumeConvert(CDbl(txtVolume2c.Text), intOldVolumeUOM, cboVolumeUOM2c.SelectedValue, CDbl(txtMW2c.Text), d, p), 1))
                 intOldVolumeUOM = cboVolumeUOM2c.SelectedValue
