@@ -51,6 +51,8 @@ Partial Public Class frmSizing
             Exit Sub
         End If
 
+        If txtFinalDischgPressure.TextLength = 0 Then Exit Sub
+
         If rdoFinalDischgPressureAbs2c.Checked Then
             txtFinalDischgPressure.Text = RoundIt(PresTypeConvert(CDbl(txtFinalDischgPressure.Text), cboFinalDischgPressureUOM2c.SelectedValue, intOldDischgPresType, DischgPressureType.Absolute, CDbl(txtAtmPressure2c.Text), cboAtmPressureUOM2c.SelectedValue), 2D)
             intOldDischgPresType = DischgPressureType.Absolute
@@ -105,9 +107,6 @@ Partial Public Class frmSizing
                 txtSpeedS2.Text = txtSpeedS1.Text
             End If
 
-            If CheckDecimal(txtSpeedS1.Text) < tbarSpeedS1.Minimum Then txtSpeedS1.Text = tbarSpeedS1.Minimum
-            If CheckDecimal(txtSpeedS1.Text) > tbarSpeedS1.Maximum Then txtSpeedS1.Text = tbarSpeedS1.Maximum
-
             ' The shared range is the overlap of both models: the higher minimum and the lower
             ' maximum. A stage 1 model of 300-1200 with a stage 2 model of 400-1000 gives 400-1000
             ' on both trackbars.
@@ -125,6 +124,10 @@ Partial Public Class frmSizing
                 tbarSpeedS1.Maximum = clsModel2.Maxspd
                 tbarSpeedS2.Maximum = clsModel2.Maxspd
             End If
+
+            If CheckDecimal(txtSpeedS1.Text) < tbarSpeedS1.Minimum Then txtSpeedS1.Text = tbarSpeedS1.Minimum
+            If CheckDecimal(txtSpeedS1.Text) > tbarSpeedS1.Maximum Then txtSpeedS1.Text = tbarSpeedS1.Maximum
+            txtSpeedS2.Text = txtSpeedS1.Text
         Else
             ' With separate drives each stage returns to its own model's speed limits.
             grpDriveThruStage.Visible = False
