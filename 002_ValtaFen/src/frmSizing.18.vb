@@ -214,7 +214,11 @@ Partial Public Class frmSizing
         End If
 
         'adding VolumeUOM
-        clsSizingCurve.VolumeUOM = cboActInletVolumeUOM.Text
+        If clsSizing.Stage = 0 Then
+            clsSizingCurve.VolumeUOM = cboActInletVolumeUOM.Text
+        Else
+            clsSizingCurve.VolumeUOM = cboActInletVolumeUOMS1.Text
+        End If
 
         dInletHeadTemp = TemperatureConvert(clsSizing.InletTemp, clsSizing.InletTempUOM, Units.English) + 459.67
         dInlePress = clsSizing.InletPres
@@ -283,7 +287,7 @@ Partial Public Class frmSizing
 
             clsSizingCurve.UOM = sPerformanceUOM
 
-            clsSizingCurve.VolumeUOM = cboActInletVolumeUOM.Text
+            clsSizingCurve.VolumeUOM = If(clsSizing.Stage = 0, cboActInletVolumeUOM.Text, cboActInletVolumeUOMS1.Text)
 
             clsSizingCurve.Save()
 
@@ -385,7 +389,7 @@ Partial Public Class frmSizing
 
                             clsSizingCalcExtend.UOM = sPerformanceUOM
 
-                            clsSizingCalcExtend.VolumeUOM = cboActInletVolumeUOM.Text
+                            clsSizingCalcExtend.VolumeUOM = If(clsSizing.Stage = 0, cboActInletVolumeUOM.Text, cboActInletVolumeUOMS1.Text)
 
                             clsSizingCalcExtend.Save()
                         Next
@@ -509,7 +513,7 @@ Partial Public Class frmSizing
 
                             clsSizingCalcExtend.UOM = sPerformanceUOM
 
-                            clsSizingCalcExtend.VolumeUOM = cboActInletVolumeUOM.Text
+                            clsSizingCalcExtend.VolumeUOM = If(clsSizing.Stage = 0, cboActInletVolumeUOM.Text, cboActInletVolumeUOMS1.Text)
 
                             clsSizingCalcExtend.Save()
                         Next
