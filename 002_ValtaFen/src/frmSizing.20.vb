@@ -68,7 +68,7 @@ Partial Public Class frmSizing
     Private Sub txtSpecificGravity_Validated(sender As Object, e As System.EventArgs) Handles txtSpecificGravity.Validated
         If txtSpecificGravity.TextLength = 0 Then txtSpecificGravity.Text = 0
 
-        If txtSpecificGravity.Text = "0" Then
+        If CDbl(txtSpecificGravity.Text) = 0 Then
             If txtMW.TextLength = 0 Or txtMW.Text = "0" Then Exit Sub
             ' A zero gravity is derived back from MW; for MW 16.04 this gives 16.04 / 28.96 =
             ' 0.5539, shown as 0.55.
@@ -344,6 +344,7 @@ Partial Public Class frmSizing
         Dim frmDetail As New frmDetail
         frmDetail.SizingID = clsSizing.SizingID
         frmDetail.ShowDialog()
+        frmDetail.Dispose()
     End Sub
 
     Private Sub ExportToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ExportToolStripMenuItem.Click
@@ -387,6 +388,7 @@ Partial Public Class frmSizing
         Dim GasDetail As New frmGasAnalysis
         GasDetail.SizingID = clsSizing.SizingID
         GasDetail.ShowDialog()
+        GasDetail.Dispose()
         clsSizing.Retrieve(clsSizing.SizingID)
         LoadForm()
     End Sub
