@@ -177,7 +177,7 @@ Partial Public Class frmSizing
         chtPower.ChartAreas(0).AxisX.RoundAxisValues()
         chtPower.ChartAreas(0).AxisX.IsStartedFromZero = False
         chtPower.ChartAreas(0).AxisY.IsStartedFromZero = False
-        chtPower.ChartAreas(0).AxisX.LineDashStyle = DataVisualization.Charting.ChartDashStyle.Dot
+        chtPower.Series("WarningPower").BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Dot
 
         chtFlow.ChartAreas(0).AxisY.Title = "Flow Rate(" & clsSizingCurve.VolumeUOM & ")"
 

@@ -82,7 +82,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         ''' With an end taken from the points, the scale reaches zero.
         ''' </summary>
         Public Property IsStartedFromZero As Boolean = True
-        Public Property LineDashStyle As ChartDashStyle = ChartDashStyle.Solid
 
         ''' <summary>
         ''' Puts the axis labels on whole multiples of the label interval.
@@ -310,9 +309,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
             ' Axis lines.
             Using axisPen As New Pen(Color.Black)
-                axisPen.DashStyle = ToDashStyle(area.AxisX.LineDashStyle)
                 g.DrawLine(axisPen, plot.Left, plot.Bottom, plot.Right, plot.Bottom)
-                axisPen.DashStyle = ToDashStyle(area.AxisY.LineDashStyle)
                 g.DrawLine(axisPen, plot.Left, plot.Top, plot.Left, plot.Bottom)
             End Using
 
