@@ -48,6 +48,13 @@ Public Class SizingTests
     End Sub
 
     <Fact>
+    Public Sub ClosesWithoutASizingWhenTheProjectIsGone()
+        Dim f As New frmSizing With {.ProposalID = 999}
+        Assert.Equal({"Proposal not found, closing..."}, Answering(Sub() f.Show()))
+        Assert.Empty(New clstblSizings().RetrieveDTSizingsByProposal(999).Rows)
+    End Sub
+
+    <Fact>
     Public Sub EnteredInputsUpdateTheFieldsThatFollowThem()
         Dim f = OpenSizing()
 

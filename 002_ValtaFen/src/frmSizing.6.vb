@@ -31,7 +31,10 @@ Partial Public Class frmSizing
         If clsProposal.EOF Then
             MessageBox.Show("Proposal not found, closing...")
             ' The message box is shown before Close, so the user sees why the form goes away.
+            ' With Recalc disabled, closing does not save the sizing that was never loaded.
+            btnRecalc.Enabled = False
             Me.Close()
+            Exit Sub
         End If
 
         Call clsSizing.RetrieveSizingsByProposal(clsProposal.ProposalID)
