@@ -46,6 +46,8 @@ Partial Public Class frmSizing
             ' depends only on the drive-through option.
             If Me.btnRecalc.Enabled Then
                 btnPrintCurve.Enabled = True
+            Else
+                btnPrintCurve.Enabled = False
             End If
 
             Me.CToolStripMenuItem.Text = "Cvt to Multi"
