@@ -351,7 +351,7 @@ Partial Public Class frmSizing
             cboDischgTempUOMS1.SelectedValue = CInt(clsSizing.DischargeTempUOM)
             ' Reapplies the unit-dependent display after the labels and units are set. It must run
             ' after both.
-            cboDischgPressureUOM_SelectionChangeCommitted(Nothing, Nothing)
+            cboDischgTempUOMS1_SelectionChangeCommitted(Nothing, Nothing)
             lblDischgTempS1_TextChanged(Nothing, Nothing)
 
             lblJacketHeatS1.Text = CStr(clsSizing.JacketHeat)
