@@ -396,6 +396,9 @@ SkipWCmpTemps2c:
                 If Conversions.RoundIt(dblCoolingWaterTempOut - dblCoolingWaterTempIn, 0) > 65 Then
                     sReq &= System.Environment.NewLine & "Coolant temperature difference exceeds maximum recommended delta T."
                 End If
+                If dblCoolingWaterTempOut <= dblCoolingWaterTempIn Then
+                    sReq &= System.Environment.NewLine & "Coolant Out Temp must be greater than Collant In Temp."
+                End If
             End If
         End If
 
