@@ -18,6 +18,7 @@ Public Class Update
                     If pList(i).ProcessName.ToLower.IndexOf("rofloperformance") > -1 Then
                         If MessageBox.Show("The TelviRex Performance software is currently running and needs to be closed before it can be updated.  Do you want to close it now?", "Confirm", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                             pList(i).Kill()
+                            pList(i).WaitForExit()
                         Else
                             ' Leaving here skips Application.Exit, so the form stays open and nothing
                             ' is copied.
@@ -71,7 +72,9 @@ Public Class Update
 
     Private Function FindInstallLocation() As String
         Dim roflokey1 As RegistryKey = Registry.LocalMachine.OpenSubKey("software\classes\installer\Assemblies\", False)
+        If roflokey1 Is Nothing Then Return ""
         Dim subkeys() As String = roflokey1.GetSubKeyNames
+        roflokey1.Close()
         For Each k As String In subkeys
             If k.IndexOf("TelviRexPerformance.exe") > -1 Then
                 'Return the folder
