@@ -169,6 +169,7 @@ Public MustInherit Class bsetblCoolantProps
     Public Function RetrieveAll() As Boolean
         RetrieveAll = False
         mbolNew = False
+        mbolDirty = False
         NewConnection()
         Clear()
         Dim strSQL As String = "Select * from tblCoolantProps"
@@ -207,7 +208,7 @@ Public MustInherit Class bsetblCoolantProps
     ''' Call only after a load that returned True.
     ''' </summary>
     Public Sub MoveFirst()
-        mbolEOF = False
+        mbolEOF = (DT.Rows.Count = 0)
         Row = 0
         SetProperties()
     End Sub

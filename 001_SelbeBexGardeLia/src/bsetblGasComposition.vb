@@ -175,6 +175,7 @@ Public MustInherit Class bsetblGasComposition
     Public Function RetrieveAll() As Boolean
         RetrieveAll = False
         mbolNew = False
+        mbolDirty = False
         NewConnection()
         Clear()
         Dim strSQL As String = "Select * from tblGasComposition"
@@ -216,7 +217,7 @@ Public MustInherit Class bsetblGasComposition
     ''' Call only after a load that returned True.
     ''' </summary>
     Public Sub MoveFirst()
-        mbolEOF = False
+        mbolEOF = (DT.Rows.Count = 0)
         Row = 0
         SetProperties()
     End Sub

@@ -245,7 +245,7 @@ Public MustInherit Class bsetblLubeOils
 
   Public Sub MoveFirst()
 
-    mbolEOF = False
+    mbolEOF = (DT.Rows.Count = 0)
     Row = 0
     SetProperties()
 

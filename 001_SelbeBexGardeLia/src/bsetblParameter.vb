@@ -176,7 +176,7 @@ Public MustInherit Class bsetblParameter
     ''' This expects at least one loaded row.
     ''' </summary>
     Public Sub MoveFirst()
-        mbolEOF = False
+        mbolEOF = (DT.Rows.Count = 0)
         Row = 0
         SetProperties()
     End Sub

@@ -536,6 +536,7 @@ Public MustInherit Class bsetblProposals
         Dim strSQL As String
 
         mbolNew = False
+        mbolDirty = False
         NewConnection()
         Clear()
 
@@ -584,10 +585,10 @@ Public MustInherit Class bsetblProposals
         DT.Clear()
     End Sub
     ''' <summary>
-    ''' The row count is not checked, so DT must hold at least one row before this is called.
+    ''' With no loaded row, EOF is set.
     ''' </summary>
     Public Sub MoveFirst()
-        mbolEOF = False
+        mbolEOF = (DT.Rows.Count = 0)
         Row = 0
 
         SetProperties()

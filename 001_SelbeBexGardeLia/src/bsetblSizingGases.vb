@@ -309,6 +309,7 @@ Public MustInherit Class bsetblSizingGases
 
 		' *** Flags.
 		mbolNew = False
+		mbolDirty = False
 
 		NewConnection()
 		Clear()

@@ -391,6 +391,7 @@ Public MustInherit Class bsetblSizingWarnings
 
                 bolRec = False
                 mbolNew = False                         'this is used by save function
+                mbolDirty = False                       'bringing up a record clears this flag
                 NewConnection()
                 Clear()                                 'clear any properties
 
@@ -451,7 +452,7 @@ Public MustInherit Class bsetblSizingWarnings
             ''' values are those read at retrieve time.
             ''' </summary>
             Public Sub MoveFirst()
-                mbolEOF = False
+                mbolEOF = (DT.Rows.Count = 0)
                 Row = 0
                 SetProperties()
             End Sub

@@ -1250,6 +1250,7 @@ Public MustInherit Class bsetblSizings
         Dim strSQL As String
         RetrieveAll = False
         mbolNew = False
+        mbolDirty = False
         NewConnection()
         Clear()
         strSQL = "Select * from tblSizings"
@@ -1291,11 +1292,11 @@ Public MustInherit Class bsetblSizings
         DT.Clear()
     End Sub
     ''' <summary>
-    ''' Use this after a retrieve that found rows. It sets EOF to False without checking the row
-    ''' count. On an empty table SetProperties finds no row 0 and skips every assignment.
+    ''' Use this after a retrieve that found rows. On an empty table EOF is set, and
+    ''' SetProperties finds no row 0 and skips every assignment.
     ''' </summary>
     Public Sub MoveFirst()
-        mbolEOF = False
+        mbolEOF = (DT.Rows.Count = 0)
         Row = 0
         SetProperties()
     End Sub

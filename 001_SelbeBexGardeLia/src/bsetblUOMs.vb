@@ -227,6 +227,7 @@ Public MustInherit Class bsetblUOMs
 
                 bolRec = False
                 mbolNew = False                         'this is used by save function
+                mbolDirty = False                       'bringing up a record clears this flag
                 NewConnection()
                 Clear()                                 'clear any properties
 
@@ -283,7 +284,7 @@ Public MustInherit Class bsetblUOMs
             ''' Requires at least one loaded row. It rewinds without re-querying.
             ''' </summary>
             Public Sub MoveFirst()
-                mbolEOF = False
+                mbolEOF = (DT.Rows.Count = 0)
                 Row = 0
                 SetProperties()
             End Sub

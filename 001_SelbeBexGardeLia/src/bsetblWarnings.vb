@@ -181,12 +181,10 @@ Public MustInherit Class bsetblWarnings
       End If
   End Function
 
-  ''' <summary>
-  ''' Unlike Retrieve, this leaves IsDirty as it was.
-  ''' </summary>
   Public Function RetrieveAll() As Boolean
       RetrieveAll = False
       mbolNew = False
+      mbolDirty = False
       NewConnection()
       Clear()
 
