@@ -187,9 +187,7 @@ Public Class clsCEDb
 
             _LastSqlStatement = SQLString
 
-            ' StartsWith is case-sensitive, so only statements beginning exactly with "Insert"
-            ' refresh Identity. "INSERT" or leading whitespace leaves the previous value in place.
-            If SQLString.StartsWith("Insert") Then
+            If SQLString.TrimStart().StartsWith("Insert", StringComparison.OrdinalIgnoreCase) Then
                 _Identity = GetIdentity()
             Else
                 'do nothing
@@ -318,10 +316,10 @@ Public Class clsCEDb
                 Return CStr(CLng(theValue))
 
             Case "System.Decimal"
-                Return CStr(CDec(theValue))
+                Return CDec(theValue).ToString(System.Globalization.CultureInfo.InvariantCulture)
 
             Case "System.Double"
-                Return CStr(CDbl(theValue))
+                Return CDbl(theValue).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
 
             Case "System.Boolean"
                 ' Booleans become unquoted 1 or 0 here, unlike clsDb, which quotes them.
@@ -335,8 +333,7 @@ Public Class clsCEDb
                 If theValue = CDate("1900-01-01") Then
                     Return "NULL"
                 Else
-                    ' CStr formats the date with the current culture.
-                    Return "'" & CStr(CDate(theValue)) & "'"
+                    Return "'" & CDate(theValue).ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "'"
                 End If
 
             Case "System.Char", "System.String"

@@ -282,7 +282,7 @@ Public Class clsDb
             ' @@IDENTITY is the last identity in the session, including ones set by triggers. This
             ' only works because the connection is still open from the insert, and it is closed
             ' afterwards in Finally unless a transaction is in use.
-            If SQLString.StartsWith("Insert") Then _Identity = GetIdentity()
+            If SQLString.TrimStart().StartsWith("Insert", StringComparison.OrdinalIgnoreCase) Then _Identity = GetIdentity()
 
             Return _AffectedRows
 

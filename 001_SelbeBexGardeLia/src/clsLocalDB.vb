@@ -210,9 +210,7 @@ Public Class clsLocalDb
             ' SqlCommand returns -1 for statements that are not INSERT, UPDATE or DELETE.
             _AffectedRows = cmd.ExecuteNonQuery
             _LastSqlStatement = SQLString
-            ' StartsWith is case-sensitive, so "INSERT", "insert" or leading spaces skip the
-            ' identity lookup.
-            If SQLString.StartsWith("Insert") Then
+            If SQLString.TrimStart().StartsWith("Insert", StringComparison.OrdinalIgnoreCase) Then
                 _Identity = GetIdentity()
             End If
             Return _AffectedRows
