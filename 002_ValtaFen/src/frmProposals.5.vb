@@ -72,10 +72,10 @@ Partial Public Class frmProposals
         ' A date that does not parse is left out of the filter without any message.
         If IsDate(txtFindDateEntered.Text) Then
             ' Both date bounds are inclusive and are sent as MM/dd/yy text.
-            strResult = strResult & " AND EnteredDate >= '" & CDate(txtFindDateEntered.Text).ToString("MM/dd/yy") & "'"
+            strResult = strResult & " AND EnteredDate >= '" & CDate(txtFindDateEntered.Text).ToString("MM/dd/yy", System.Globalization.CultureInfo.InvariantCulture) & "'"
         End If
         If IsDate(txtFindDateEnteredTo.Text) Then
-            strResult = strResult & " AND EnteredDate <= '" & CDate(txtFindDateEnteredTo.Text).ToString("MM/dd/yy") & "'"
+            strResult = strResult & " AND EnteredDate <= '" & CDate(txtFindDateEnteredTo.Text).ToString("MM/dd/yy", System.Globalization.CultureInfo.InvariantCulture) & "'"
         End If
         If txtFindSerialNumber.TextLength > 0 Then
             strResult = strResult & " AND SerialNumber like '%" & txtFindSerialNumber.Text.Replace("'", "''") & "%'"

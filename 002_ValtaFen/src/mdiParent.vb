@@ -274,7 +274,7 @@ Public Class mdiParent
         End If
         Select Case DataType
             Case "System.Int16", "System.Int32", "System.Int64", "System.Decimal", "System.Double", "System.Single"
-                tmpValue = CType(theValue, String)
+                tmpValue = Convert.ToString(theValue, System.Globalization.CultureInfo.InvariantCulture)
             Case "System.Boolean"
                 If theValue = True Then
                     tmpValue = "'1'"
@@ -285,7 +285,7 @@ Public Class mdiParent
                 If theValue = #1/1/1900# Then
                     tmpValue = "NULL"
                 Else
-                    tmpValue = "'" & CDate(theValue).ToString("MM/dd/yy") & "'"
+                    tmpValue = "'" & CDate(theValue).ToString("MM/dd/yy", System.Globalization.CultureInfo.InvariantCulture) & "'"
                 End If
             Case "System.Char", "System.String", "String"
                 If Len(theValue) = 0 Then
