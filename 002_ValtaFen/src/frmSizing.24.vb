@@ -98,6 +98,7 @@ Partial Public Class frmSizing
         Dim Lube As New frmLube
         Lube.SizingID = clsSizing.SizingID
         Lube.ShowDialog()
+        Lube.Dispose()
         clsSizing.Retrieve(clsSizing.SizingID)
         LoadForm()
     End Sub
@@ -122,6 +123,7 @@ Partial Public Class frmSizing
             PowerCurve.UOM = dr("UOM")
         Next
         PowerCurve.ShowDialog()
+        PowerCurve.Dispose()
         clsSizing.Retrieve(clsSizing.SizingID)
         LoadForm()
     End Sub

@@ -129,6 +129,7 @@ Public Class mdiParent
     Private Sub AdministratorViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AdministratorViewToolStripMenuItem.Click
         Dim SignIn As New frmSignIn
         SignIn.ShowDialog()
+        SignIn.Dispose()
     End Sub
 
     Private Sub TelviRexWebsiteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TelviRexWebsiteToolStripMenuItem.Click
