@@ -1156,6 +1156,7 @@ Public Class frmGasAnalysis
             'RadioButton was set from retrieve DB, not user
             Exit Sub
         End If
+        If txtInletPressure.TextLength = 0 Then Exit Sub
 
         ' Converts between gauge and absolute using the sizing's atmospheric pressure, rounded to
         ' 1 place, then records the new type for the next switch.

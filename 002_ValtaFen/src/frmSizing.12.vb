@@ -134,6 +134,7 @@ Partial Public Class frmSizing
         ' Skips conversion while no previous type is recorded and the saved record already has
         ' one, so the stored value is left as it is.
         If intOldInletPresType = 0 And clsSizing.InletPresType > 0 Then Exit Sub
+        If txtInletPressure.TextLength = 0 Then Exit Sub
         ' Type 1 is absolute and 2 is gauge. The conversion needs atmospheric pressure in its own
         ' unit to shift between the two.
         If rdoInletPressureAbs.Checked Then
@@ -155,6 +156,7 @@ Partial Public Class frmSizing
         ' Same rule as for inlet pressure: no conversion while the previous type is 0 and the
         ' record already has a type.
         If intOldDischgPresType = 0 And clsSizing.DischgPresType > 0 Then Exit Sub
+        If txtDischgPressure.TextLength = 0 Then Exit Sub
         If rdoDischgPressureAbs.Checked Then
             ' Absolute is type 1, converted through the atmospheric pressure value and its unit.
             txtDischgPressure.Text = RoundIt(PresTypeConvert(txtDischgPressure.Text, cboDischgPressureUOM.SelectedValue, intOldDischgPresType, 1, txtAtmPressure.Text, cboAtmPressureUOM.SelectedValue), 2)

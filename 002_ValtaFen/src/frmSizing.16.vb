@@ -214,6 +214,7 @@ Partial Public Class frmSizing
         ' While no previous type is recorded there is nothing to convert from, so the change is
         ' ignored once the sizing object holds a type.
         If intOldInletPresType = 0 And clsSizing.InletPresType > 0 Then Return
+        If txtInletPressure2c.TextLength = 0 Then Return
         ' This handler is attached only to the absolute button, so the Else branch means the gauge
         ' button is now checked.
         If rdoInletPressureAbs2c.Checked Then
@@ -257,6 +258,7 @@ Partial Public Class frmSizing
 
     Private Sub rdoInletPressureAbsS2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoInletPressureAbsS2.CheckedChanged
         If intOldInletPresType2 = 0 And clsSizing2.InletPresType > 0 Then Return
+        If txtInletPressureS2.TextLength = 0 Then Return
         If rdoInletPressureAbsS2.Checked Then
             txtInletPressureS2.Text = CStr(RoundIt(PresTypeConvert(CDbl(txtInletPressureS2.Text), cboInletPressureUOMS2.SelectedValue, intOldInletPresType2, eForcePresType.Abs, CDbl(txtAtmPressure2c.Text), cboAtmPressureUOM2c.SelectedValue), 2))
             intOldInletPresType2 = eForcePresType.Abs
@@ -270,6 +272,7 @@ Partial Public Class frmSizing
 
     Private Sub rdoDischgPressureAbsS1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoDischgPressureAbsS1.CheckedChanged
         If intOldDischgPresType1 = 0 And clsSizing.DischgPresType > 0 Then Return
+        If txtDischgPressureS1.TextLength = 0 Then Return
         If rdoDischgPressureAbsS1.Checked Then
             txtDischgPressureS1.Text = CStr(RoundIt(PresTypeConvert(CDbl(txtDischgPressureS1.Text), cboDischgPressureUOMS1.SelectedValue, intOldDischgPresType1, eForcePresType.Abs, CDbl(txtAtmPressure2c.Text), cboAtmPressureUOM2c.SelectedValue), 2))
             intOldDischgPresType1 = eForcePresType.Abs
