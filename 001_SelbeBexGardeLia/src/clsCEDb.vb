@@ -98,7 +98,6 @@ Public Class clsCEDb
             Return rs
 
         Catch
-            Dim errstr As String = Err.Description
             Throw New Exception(Err.Description)
         Finally
 
@@ -140,7 +139,6 @@ Public Class clsCEDb
             Return dt
 
         Catch
-            Dim errstr As String = Err.Description
             Throw New Exception(Err.Description)
         Finally
             _Connection.Close()

@@ -244,7 +244,6 @@ Public Class clsDb
 
         Catch
 
-            Dim errstr As String = Err.Description
             Throw New Exception(Err.Description)
 
         Finally

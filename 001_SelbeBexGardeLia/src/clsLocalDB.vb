@@ -155,7 +155,6 @@ Public Class clsLocalDb
 
         Dim da As New SqlClient.SqlDataAdapter
         Dim dt As New DataTable
-        Dim ErrorMsg As String
 
         Try
             '-------------------------------------------------------
@@ -176,7 +175,6 @@ Public Class clsLocalDb
             Return dt
 
         Catch
-            ErrorMsg = Err.Description
             Throw New Exception(Err.Description)
 
         Finally

@@ -93,7 +93,6 @@ Public Class clsOleDb
 
             Return rdr
         Catch
-            Dim ErrorMsg As String = Err.Description
             ' No reader owns the connection on failure, so it is closed here.
             If _Connection IsNot Nothing Then _Connection.Close()
             Throw New Exception(Err.Description)
@@ -105,7 +104,6 @@ Public Class clsOleDb
 
         Dim da As New OleDbDataAdapter
         Dim dt As New DataTable
-        Dim ErrorMsg As String
 
         Try
 
@@ -124,7 +122,6 @@ Public Class clsOleDb
             Return dt
 
         Catch
-            ErrorMsg = Err.Description
             Throw New Exception(Err.Description)
         Finally
             _Connection.Close()

@@ -3,7 +3,6 @@ Module CrystalReportsCode
         Dim data_set As New DataSet
         Try
 
-            Dim myreportobj As CrystalDecisions.CrystalReports.Engine.ReportObject
             data_set.Tables.Add(argDT)
             data_set.Tables(0).TableName = argTableName
             If argDT2 IsNot Nothing Then

@@ -2110,8 +2110,6 @@ Fin:
     End Sub
 
     Public Sub msScatterValues(ByVal piStage As Integer)
-        Dim ldblSpeed As Double
-        Dim liCounter As Integer
         Dim lclsSizings As New clstblSizings
         Dim lclsSizings2 As clstblSizings
 

@@ -82,9 +82,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
         End Property
     End Class
 
-    Public Class ReportObject
-    End Class
-
 End Namespace
 
 Namespace CrystalDecisions.[Shared]
