@@ -148,9 +148,9 @@ Public Class clsCEDb
 
     Private Sub CreateConnection()
         If _Connection Is Nothing Then
-            ' gDatabase is read only when the connection is first created. Later changes to it are
-            ' not picked up by this instance.
-            _Connection = New SqlCeConnection("Data Source=" & gDatabase & ";Password='<DB_PASSWORD>'")
+            ' The Database property once set, else gDatabase, is read only when the connection is
+            ' first created. Later changes to it are not picked up by this instance.
+            _Connection = New SqlCeConnection("Data Source=" & If(_Database.Length > 0, _Database, gDatabase) & ";Password='<DB_PASSWORD>'")
         End If
     End Sub
 

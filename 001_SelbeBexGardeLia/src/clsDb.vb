@@ -24,6 +24,7 @@ Public Class clsDb
     Private _Database As String = "oncontact"
     Private _Username As String = "caregiver"
     Private _Password As String = "<DB_PASSWORD>"
+    Private _HostSet, _DatabaseSet, _UsernameSet, _PasswordSet As Boolean
 
     Private _Connection As IDbConnection
     Private _Transaction As IDbTransaction
@@ -69,20 +70,24 @@ Public Class clsDb
 
         Dim argConnectionString As String
 
-        ' The string is built from the globals, not the Host, Database, Username or Password
-        ' fields. An empty gUsername selects Windows integrated login, and Nothing throws.
-        If gUsername.Length > 0 Then
+        ' Each of Host, Database, Username and Password is used once set, otherwise its global.
+        ' An empty user name selects Windows integrated login, and Nothing throws.
+        Dim hostName As String = If(_HostSet, _Host, gHost)
+        Dim databaseName As String = If(_DatabaseSet, _Database, gDatabase)
+        Dim userName As String = If(_UsernameSet, _Username, gUsername)
+        Dim userPassword As String = If(_PasswordSet, _Password, gPassword)
+        If userName.Length > 0 Then
 
             argConnectionString _
-             = "Data Source=" & gHost & ";" _
-               & "initial catalog=" & gDatabase & ";" _
-               & "User ID = " & gUsername & "; " _
-               & "password = " & gPassword
+             = "Data Source=" & hostName & ";" _
+               & "initial catalog=" & databaseName & ";" _
+               & "User ID = " & userName & "; " _
+               & "password = " & userPassword
 
         Else
             argConnectionString _
-                 = "Data Source=" & gHost & ";" _
-                   & "initial catalog=" & gDatabase & ";" _
+                 = "Data Source=" & hostName & ";" _
+                   & "initial catalog=" & databaseName & ";" _
                    & "Trusted_Connection=YES"
 
         End If
@@ -187,24 +192,28 @@ Public Class clsDb
     Public WriteOnly Property Host() As String
         Set(ByVal Value As String)
             _Host = Value
+            _HostSet = True
         End Set
     End Property
 
     Public WriteOnly Property Database() As String
         Set(ByVal Value As String)
             _Database = Value
+            _DatabaseSet = True
         End Set
     End Property
 
     Public WriteOnly Property Username() As String
         Set(ByVal Value As String)
             _Username = Value
+            _UsernameSet = True
         End Set
     End Property
 
     Public WriteOnly Property Password() As String
         Set(ByVal Value As String)
             _Password = Value
+            _PasswordSet = True
         End Set
     End Property
 
