@@ -4,7 +4,7 @@
 # A database file that a client names and that does not exist yet is created from the schema
 # script; relative names are taken from the folder the stand-in runs in.
 # Settings (environment): SQLSERVER_PORT (14330), SQLSERVER_EXE (the Debug build),
-# SQLSERVER_SCHEMA (002_ValtaFen/src/TelviRex.sql), SQLSERVER_DIR (the current folder),
+# SQLSERVER_SCHEMA (ValtaFen/TelviRex.sql), SQLSERVER_DIR (the current folder),
 # SQLSERVER_LOG (${TMPDIR:-/tmp}/sqlserver-standin.log).
 # Clients signing in with Integrated Security need NTLM_USER_FILE: ". stubs/sqlserver-env.sh".
 set -e
@@ -12,7 +12,7 @@ here=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 . "$here/sqlserver-env.sh"
 port=${SQLSERVER_PORT:-14330}
 exe=$(realpath -m "${SQLSERVER_EXE:-$here/SqlServer/bin/Debug/net48/SqlServerStandIn.exe}")
-schema=$(realpath -m "${SQLSERVER_SCHEMA:-$here/../002_ValtaFen/src/TelviRex.sql}")
+schema=$(realpath -m "${SQLSERVER_SCHEMA:-$here/../ValtaFen/TelviRex.sql}")
 log=$(realpath -m "${SQLSERVER_LOG:-${TMPDIR:-/tmp}/sqlserver-standin.log}")
 [ -f "$exe" ] || { echo "start-sqlserver: $exe is not built" >&2; exit 1; }
 if (exec 3<>"/dev/tcp/127.0.0.1/$port") 2>/dev/null; then
