@@ -242,7 +242,7 @@ Public Class clsDb
         Try
 
             OpenDatabaseConnection()
-            _da.SelectCommand = CType(CreateDatabaseCommand(SQLString, _Connection, _Transaction), SqlClient.SqlCommand)
+            _da.SelectCommand = CType(CreateDatabaseCommand(SQLString, _Connection, ActiveTransaction()), SqlClient.SqlCommand)
             _da.Fill(_dt)
 
             _AffectedRows = _dt.Rows.Count()
@@ -259,7 +259,7 @@ Public Class clsDb
 
             ' The connection is closed after every call, including one supplied through
             ' SetDatabaseConnection, unless a transaction is in use.
-            If _Transaction Is Nothing Then CloseConnection()
+            If ActiveTransaction() Is Nothing Then CloseConnection()
 
         End Try
 
@@ -270,7 +270,7 @@ Public Class clsDb
         Try
 
             OpenDatabaseConnection()
-            Dim _cmd As IDbCommand = CreateDatabaseCommand(SQLString, _Connection, _Transaction)
+            Dim _cmd As IDbCommand = CreateDatabaseCommand(SQLString, _Connection, ActiveTransaction())
 
             If Not SQLParameters Is Nothing Then
 
@@ -302,7 +302,7 @@ Public Class clsDb
 
         Finally
 
-            If _Transaction Is Nothing Then CloseConnection()
+            If ActiveTransaction() Is Nothing Then CloseConnection()
 
         End Try
 
@@ -316,12 +316,20 @@ Public Class clsDb
         If _Connection.State <> ConnectionState.Closed Then _Connection.Close()
     End Function
 
+    Private Function ActiveTransaction() As IDbTransaction
+        ' A committed or rolled back transaction no longer has a connection.
+        If _Transaction IsNot Nothing AndAlso _Transaction.Connection IsNot Nothing Then
+            Return _Transaction
+        End If
+        Return Nothing
+    End Function
+
     Public Function ExecuteScaler(ByVal SQLString As String) As Object
 
         Try
 
             OpenDatabaseConnection()
-            Dim _conm As IDbCommand = CreateDatabaseCommand(SQLString, _Connection, _Transaction)
+            Dim _conm As IDbCommand = CreateDatabaseCommand(SQLString, _Connection, ActiveTransaction())
             _LastSqlStatement = SQLString
             Dim theScaler As Object = _conm.ExecuteScalar
             Return theScaler
@@ -332,7 +340,7 @@ Public Class clsDb
 
         Finally
 
-            If _Transaction Is Nothing Then _Connection.Close()
+            If ActiveTransaction() Is Nothing Then _Connection.Close()
 
         End Try
 
