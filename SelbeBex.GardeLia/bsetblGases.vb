@@ -12,6 +12,8 @@ Public MustInherit Class bsetblGases
   Private mbolDirty As Boolean
 
   Private mstrGasName As String
+  ' The GasName that the stored row carries, so an Update or Delete finds it after a rename.
+  Private mstrLoadedGasName As String = ""
   Private mstrChemicalFormula As String
   Private mdblSpecificGravity As Double
   Private mdblKValue As Double
@@ -182,6 +184,7 @@ Public MustInherit Class bsetblGases
   Public Sub Clear()
 
     mstrGasName = ""
+    mstrLoadedGasName = ""
     mstrChemicalFormula = ""
     mdblSpecificGravity = 0
     mdblKValue = 0
@@ -364,6 +367,7 @@ Public MustInherit Class bsetblGases
     ' A null column maps to "", 0 or False. IIf evaluates both arms, which works here because
     ' reading a null column returns DBNull rather than failing.
     mstrGasName = IIf(IsDBNull(DT.Rows(Row).Item("GasName")), "", DT.Rows(Row).Item("GasName"))
+    mstrLoadedGasName = mstrGasName
     mstrChemicalFormula = IIf(IsDBNull(DT.Rows(Row).Item("ChemicalFormula")), "", DT.Rows(Row).Item("ChemicalFormula"))
     mdblSpecificGravity = IIf(IsDBNull(DT.Rows(Row).Item("SpecificGravity")), 0, DT.Rows(Row).Item("SpecificGravity"))
     mdblKValue = IIf(IsDBNull(DT.Rows(Row).Item("KValue")), 0, DT.Rows(Row).Item("KValue"))
@@ -423,6 +427,7 @@ Public MustInherit Class bsetblGases
       Else
 
         strSQL = "Update tblGases Set "
+        strSQL &= "[GasName] = " & gDB.FixSql(mstrGasName, "") & ", "
         strSQL &= "[ChemicalFormula] = " & gDB.FixSql(mstrChemicalFormula, "") & ", "
         strSQL &= "[SpecificGravity] = " & mdblSpecificGravity.ToString.Replace(",", ".") & ", "
         strSQL &= "[KValue] = " & mdblKValue.ToString.Replace(",", ".") & ", "
@@ -433,9 +438,9 @@ Public MustInherit Class bsetblGases
         strSQL &= "[Synonym] = " & gDB.FixSql(mstrSynonym, "") & ", "
         strSQL &= "[Abbreviation] = " & gDB.FixSql(mstrAbbreviation, "")
 
-        ' GasName is left out of the Set list because it picks the row to update, so the statement
-        ' changes whichever row carries the current GasName.
-        strSQL &= " Where GasName = " & gDB.FixSql(mstrGasName, "")
+        ' The row is picked by the GasName it was loaded or saved with, so a changed GasName
+        ' renames it.
+        strSQL &= " Where GasName = " & gDB.FixSql(mstrLoadedGasName, "")
 
       End If
 
@@ -451,6 +456,7 @@ Public MustInherit Class bsetblGases
         bRv = True
         mbolNew = False
         mbolDirty = False
+        mstrLoadedGasName = mstrGasName
       End If
 
     Catch ex As Exception
@@ -471,7 +477,7 @@ Public MustInherit Class bsetblGases
       bRv = False
 
       strSQL = "Delete from tblGases "
-      strSQL &= "Where GasName = " & gDB.FixSql(mstrGasName, "")
+      strSQL &= "Where GasName = " & gDB.FixSql(mstrLoadedGasName, "")
 
       rowCount = gDB.ExecuteNonQuery(strSQL)
 

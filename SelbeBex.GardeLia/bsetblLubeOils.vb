@@ -12,6 +12,8 @@ Public MustInherit Class bsetblLubeOils
   Private mbolDirty As Boolean
 
   Private mstrOilType As String
+  ' The OilType that the stored row carries, so an Update or Delete finds it after a rename.
+  Private mstrLoadedOilType As String = ""
   Private mintSelectSequence As Short
   Private mstrDescription As String
   Private mstrSuggestedBrands As String
@@ -102,6 +104,7 @@ Public MustInherit Class bsetblLubeOils
   Public Sub Clear()
 
     mstrOilType = ""
+    mstrLoadedOilType = ""
     mintSelectSequence = 0
     mstrDescription = ""
     mstrSuggestedBrands = ""
@@ -268,6 +271,7 @@ Public MustInherit Class bsetblLubeOils
     On Error Resume Next
 
     mstrOilType = IIf(IsDBNull(DT.Rows(Row).Item("OilType")), "", DT.Rows(Row).Item("OilType"))
+    mstrLoadedOilType = mstrOilType
     ' A null sequence becomes 0, and the Object returned by IIf is converted to Short on
     ' assignment.
     mintSelectSequence = IIf(IsDBNull(DT.Rows(Row).Item("SelectSequence")), 0, DT.Rows(Row).Item("SelectSequence"))
@@ -310,13 +314,14 @@ Public MustInherit Class bsetblLubeOils
       Else
 
         strSQL = "Update tblLubeOils Set "
+        strSQL &= "[OilType] = " & gDB.FixSql(mstrOilType, "") & ", "
         strSQL &= "[SelectSequence] = " & mintSelectSequence & ", "
         strSQL &= "[Description] = " & gDB.FixSql(mstrDescription, "") & ", "
         strSQL &= "[SuggestedBrands] = " & gDB.FixSql(mstrSuggestedBrands, "")
 
-        ' OilType is left out of the Set list because it picks the row to update, so the statement
-        ' changes whichever row carries the current OilType.
-        strSQL &= " Where OilType = " & gDB.FixSql(mstrOilType, "")
+        ' The row is picked by the OilType it was loaded or saved with, so a changed OilType
+        ' renames it.
+        strSQL &= " Where OilType = " & gDB.FixSql(mstrLoadedOilType, "")
 
       End If
 
@@ -331,6 +336,7 @@ Public MustInherit Class bsetblLubeOils
         bRv = True
         mbolNew = False
         mbolDirty = False
+        mstrLoadedOilType = mstrOilType
       End If
 
     Catch ex As Exception
@@ -350,7 +356,7 @@ Public MustInherit Class bsetblLubeOils
       bRv = False
 
       strSQL = "Delete from tblLubeOils "
-      strSQL &= "Where OilType = " & gDB.FixSql(mstrOilType, "")
+      strSQL &= "Where OilType = " & gDB.FixSql(mstrLoadedOilType, "")
 
       rowCount = gDB.ExecuteNonQuery(strSQL)
 

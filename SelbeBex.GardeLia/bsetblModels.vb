@@ -32,6 +32,8 @@ Public MustInherit Class bsetblModels
     Private mbolDirty As Boolean
 
     Private mstrModel As String
+    ' The Model that the stored row carries, so an Update or Delete finds it after a rename.
+    Private mstrLoadedModel As String = ""
     Private mstrModelType As String
     Private mintSelectionSequence As Short
     Private mdblRpmStd As Double
@@ -889,6 +891,7 @@ Public MustInherit Class bsetblModels
     Public Sub Clear()
 
         mstrModel = ""
+        mstrLoadedModel = ""
         mstrModelType = ""
         mintSelectionSequence = 0
         mdblRpmStd = 0
@@ -1157,6 +1160,7 @@ Public MustInherit Class bsetblModels
         ' throwing for a null column. Null columns become "", 0 or False. Non-null values are
         ' converted implicitly under Option Strict Off.
         mstrModel = IIf(IsDBNull(DT.Rows(Row).Item("Model")), "", DT.Rows(Row).Item("Model"))
+        mstrLoadedModel = mstrModel
         mstrModelType = IIf(IsDBNull(DT.Rows(Row).Item("ModelType")), "", DT.Rows(Row).Item("ModelType"))
         mintSelectionSequence = IIf(IsDBNull(DT.Rows(Row).Item("SelectionSequence")), 0, DT.Rows(Row).Item("SelectionSequence"))
         mdblRpmStd = IIf(IsDBNull(DT.Rows(Row).Item("RpmStd")), 0, DT.Rows(Row).Item("RpmStd"))
@@ -1387,6 +1391,7 @@ Public MustInherit Class bsetblModels
             Else
                 strSQL = "Update tblModels " & _
                 "Set "
+                strSQL = strSQL & "[Model] = " & gDB.FixSql(mstrModel, "") & ", "
                 strSQL = strSQL & "[ModelType] = " & gDB.FixSql(mstrModelType, "") & ", "
                 strSQL = strSQL & "[SelectionSequence] = " & mintSelectionSequence & ", "
                 strSQL = strSQL & "[RpmStd] = " & mdblRpmStd.ToString.Replace(",", ".") & ", "
@@ -1448,11 +1453,9 @@ Public MustInherit Class bsetblModels
                 strSQL = strSQL & "[MatchingVacuumPump] = " & gDB.FixSql(mstrMatchingVacuumPump, "") & ", "
                 strSQL = strSQL & "[PintsPerHr] = " & mdecPintsPerHr.ToString.Replace(",", ".") & ", "
                 strSQL = strSQL & "[PintsPerHrFR] = " & mdecPintsPerHrFR.ToString.Replace(",", ".")
-                ' Model is only the key in this Where clause and is never in the Set list.
-                ' Changing Model on a loaded record and then saving therefore targets rows that
-                ' already carry the new name, not the row that was loaded. If none match, Save
-                ' returns False.
-                strSQL = strSQL & " Where Model = " & gDB.FixSql(mstrModel, "")
+                ' The row is picked by the Model it was loaded or saved with, so a changed Model
+                ' renames it. If none match, Save returns False.
+                strSQL = strSQL & " Where Model = " & gDB.FixSql(mstrLoadedModel, "")
             End If
 
             ' colParms is never filled in this method, so the branch without parameters is the one
@@ -1470,6 +1473,7 @@ Public MustInherit Class bsetblModels
                 ' on Model.
                 mbolNew = (0 = 1)
                 mbolDirty = (0 = 1)
+                mstrLoadedModel = mstrModel
             End If
 
         Catch ex
@@ -1481,7 +1485,7 @@ Public MustInherit Class bsetblModels
     End Function
 
     ''' <summary>
-    ''' Deletes every row whose Model equals the current Model. On success the record is marked
+    ''' Deletes every row whose Model equals the Model it was loaded or saved with. On success the record is marked
     ''' neither new nor dirty, but the fields and the loaded table keep their values. After a
     ''' property change, a later Save would issue an Update, not an Insert.
     ''' </summary>
@@ -1495,7 +1499,7 @@ Public MustInherit Class bsetblModels
 
             Delete = False
             strSQL = "Delete from tblModels "
-            strSQL = strSQL & "Where Model = " & gDB.FixSql(mstrModel, "")
+            strSQL = strSQL & "Where Model = " & gDB.FixSql(mstrLoadedModel, "")
             lngRowsAffected = gDB.ExecuteNonQuery(strSQL)
             ' Zero affected rows, for example when no model has that name, returns False and
             ' leaves the flags unchanged.

@@ -26,6 +26,8 @@ Public MustInherit Class bsetblParameter
     End Property
 
     Private mstrName As String
+    ' The Name that the stored row carries, so an Update or Delete finds it after a rename.
+    Private mstrLoadedName As String = ""
     Public Property Name As String
         Get
             Return mstrName
@@ -68,6 +70,7 @@ Public MustInherit Class bsetblParameter
     ''' </summary>
     Public Sub Clear()
         mstrName = ""
+        mstrLoadedName = ""
         mstrValue = ""
     End Sub
 
@@ -195,6 +198,7 @@ Public MustInherit Class bsetblParameter
 
         ' A DBNull column is read as an empty string, so a loaded record never holds Nothing.
         mstrName = IIf(IsDBNull(DT.Rows(Row).Item("Name")), "", DT.Rows(Row).Item("Name"))
+        mstrLoadedName = mstrName
         mstrValue = IIf(IsDBNull(DT.Rows(Row).Item("Value")), "", DT.Rows(Row).Item("Value"))
     End Sub
 
@@ -216,10 +220,11 @@ Public MustInherit Class bsetblParameter
                 strSQL += gDB.FixSql(mstrValue, "") & ")"
             Else
                 strSQL = "Update tblParameter Set "
+                strSQL += "[Name] = " & gDB.FixSql(mstrName, "") & ", "
                 strSQL += "[Value] = " & gDB.FixSql(mstrValue, "")
-                ' The row is matched by the current Name, so Name acts as the key and only Value
-                ' is written.
-                strSQL += " Where Name = " & gDB.FixSql(mstrName, "")
+                ' The row is matched by the Name it was loaded or saved with, so a changed Name
+                ' renames it.
+                strSQL += " Where Name = " & gDB.FixSql(mstrLoadedName, "")
             End If
             Dim lngReturn As Long
             If sqlParameters.Count > 0 Then
@@ -233,6 +238,7 @@ Public MustInherit Class bsetblParameter
                 Save = True
                 mbolNew = False
                 mbolDirty = False
+                mstrLoadedName = mstrName
             End If
         Catch ex As Exception
             ' Only the message is kept, so the original exception type and stack trace are lost.
@@ -244,7 +250,7 @@ Public MustInherit Class bsetblParameter
         Try
             Dim strSQL As String
             strSQL = "Delete from tblParameter "
-            strSQL += "Where Name = " & gDB.FixSql(mstrName, "")
+            strSQL += "Where Name = " & gDB.FixSql(mstrLoadedName, "")
             Dim lngReturn As Long
             lngReturn = gDB.ExecuteNonQuery(strSQL)
             If lngReturn > 0 Then

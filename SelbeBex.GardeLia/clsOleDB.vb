@@ -139,10 +139,11 @@ Public Class clsOleDb
             Dim databaseName As String = If(_Database, gDatabase)
             Dim userName As String = If(_Username, gUsername)
             Dim userPassword As String = If(_Password, gPassword)
-            ' The provider must not be Nothing. When it is empty, the string names host, catalog and
-            ' credentials. Otherwise the database is used as the Data Source for the given provider.
+            ' The provider must not be Nothing. When it is empty, the string names SQL Server's OLE DB
+            ' provider, host, catalog and credentials. Otherwise the database is used as the Data
+            ' Source for the given provider.
             If providerName.Length = 0 Then
-                _Connection = New OleDb.OleDbConnection("Data Source=" & hostName & ";initial catalog=" & _
+                _Connection = New OleDb.OleDbConnection("Provider=SQLOLEDB;Data Source=" & hostName & ";initial catalog=" & _
                                                         databaseName & ";User ID = " & userName & _
                                                         "; password = " & userPassword)
             Else

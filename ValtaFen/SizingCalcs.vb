@@ -565,7 +565,8 @@ Fin:
         lcdlsSizingGases.RetrieveSizingWaterVapor(giSizingID)
 
         If Not lcdlsSizingGases.EOF Then
-            'In PSIA
+            'In PSIA; the fit takes the temperature in Celsius, as in CalcMaxPctSaturation
+            Temp = TemperatureConvert(Temp, 1, 2)
             gdblPv = 6.1121 * (Exp((18.678 - Temp / 234.5) * Temp / (257.14 + Temp))) / 68.94757
             ' Mol percent × total pressure / saturation pressure is the percent saturation. 2 mol
             ' percent at 14.7 psia over 0.339 psia gives 86.7, stored as the integer 87. Anything
@@ -1682,7 +1683,8 @@ Fin1:
                         End If
                         lsWarning2 = ""
 
-                        If llbtemp > lrsModels.SDMIN Then
+                        ' The reported minimum sheave is never below the model's own SDMIN.
+                        If llbtemp < lrsModels.SDMIN Then
                             lsWarning = "Compressor may be V-belt driven with the sheave on the shaft from the inlet side only.  Minimum sheave diameter = " & Str(RoundIt(lrsModels.SDMIN, 3)) & " in."
                             lsWarning2 = Str(RoundIt(lrsModels.SDMIN, 3))
                         Else
@@ -2520,8 +2522,9 @@ LookUpBooster:
                     GoTo End_of_sizing
                 End If
 
-                ' When the speeds cross over after a step, the step is cut to a tenth. This loop
-                ' has no count limit: it ends only on a match or a sizing failure.
+                ' When the speeds cross over after a step, the step is cut to a tenth. Speeds are
+                ' whole rpm, so they may never meet; once the step falls below 0.001 the match
+                ' fails as a sizing failure does.
                 If liValueK = 2 Then
                     If mdblSpeed2 < mdblSpeed1 Then
                         mnValueC = mnValueC / 10
@@ -2531,6 +2534,13 @@ LookUpBooster:
                         mnValueC = mnValueC / 10
                     End If
 
+                End If
+
+                If mnValueC < 0.001 Then
+                    lder = "Unable to match compressor speeds. Please Consult Factory."
+                    Post_Warning(lder, True, 1029)
+                    lgdblModelCount = 1
+                    GoTo End_of_sizing
                 End If
             Loop
 

@@ -390,14 +390,14 @@ Partial Public Class frmSizing
             ' labelled with stage 1's unit.
             lblTotalHPRequired2c.Text = CStr(clsSizing.RequiredHP + PowerConvert(clsSizing2.RequiredHP, clsSizing2.RequiredHPUOM, clsSizing.RequiredHPUOM))
             cboTotalHPRequiredUOM2c.SelectedValue = CInt(clsSizing.RequiredHPUOM)
-            ' Torques are added as stored, with no conversion. The total and both stage labels
-            ' take stage 1's torque unit.
-            lblTotalOpTorque2c.Text = CStr(RoundIt(clsSizing.OperatingTorque + clsSizing2.OperatingTorque, 1))
+            ' Stage 2 torque is converted into stage 1's unit before adding; each stage label
+            ' takes its own stage's unit.
+            lblTotalOpTorque2c.Text = CStr(RoundIt(clsSizing.OperatingTorque + TorqueConvert(clsSizing2.OperatingTorque, clsSizing2.OperatingTorqueUOM, clsSizing.OperatingTorqueUOM), 1))
             lblTotalOpTorqueUOM2c.Text = GetTorqueUOM(clsSizing.OperatingTorqueUOM)
             lblOpTorqueS1.Text = CStr(RoundIt(clsSizing.OperatingTorque, 1))
             lblOpTorqueUOMS1.Text = GetTorqueUOM(clsSizing.OperatingTorqueUOM)
             lblOpTorqueS2.Text = CStr(RoundIt(clsSizing2.OperatingTorque, 1))
-            lblOpTorqueUOMS2.Text = GetTorqueUOM(clsSizing.OperatingTorqueUOM)
+            lblOpTorqueUOMS2.Text = GetTorqueUOM(clsSizing2.OperatingTorqueUOM)
 
             lblSecondStageDischgTemp.Text = CStr(clsSizing2.DischargeTemp)
             cboSecondStageDischgTempUOM2c.SelectedValue = CInt(clsSizing2.DischargeTempUOM)

@@ -281,6 +281,7 @@ Partial Public Class frmSizing
         Dim torqueUnits As String = ""
 
         Models.Retrieve(clsSizing.Model)
+        Dim minSpeed As Double = Models.Minspd
 
         Dim sugHorsepowerUOM As Short = 0
         sugHorsepower = 0
@@ -293,6 +294,9 @@ Partial Public Class frmSizing
             ' For two stages the torque uses the combined power of both stages, in the unit chosen
             ' on the two-stage combo.
             sugHorsepower = clsSizing.RequiredHP() + clsSizing2.RequiredHP()
+            ' Both stages were sized at the higher of the two model minimums.
+            Models.Retrieve(clsSizing2.Model)
+            If Models.Minspd < minSpeed Then Models.Retrieve(clsSizing.Model)
         End If
 
         If sugHorsepowerUOM = 1 Then

@@ -85,6 +85,8 @@ Public Class mdiParent
         Dim theDate As String
         Dim topDate As String = ""
         Dim filePaths() As String = Directory.GetFiles("C:\TelviRex", "*.sql")
+        ' Scripts run in date order, so a failed one stops the later ones.
+        Array.Sort(filePaths)
         For Each fName As String In filePaths
 
             theDate = Path.GetFileName(fName).Substring(0, 10)
@@ -104,6 +106,8 @@ Public Class mdiParent
                     End If
                 Catch ex As Exception
                     MessageBox.Show("Database updates-" & ex.Message)
+                    ' The failed script and those after it are kept to be run at the next start.
+                    Exit For
                 End Try
             End If
             File.Delete(fName)
@@ -240,8 +244,9 @@ Public Class mdiParent
         Dim cmd As New SqlCommand("Set Identity_Insert " & QuoteName(argDT.TableName) & " ON", SQLConn)
         Dim rows As Integer = cmd.ExecuteNonQuery
 
-        Try
-            For Each dr As DataRow In argDT.Rows
+        Dim lastError As String = ""
+        For Each dr As DataRow In argDT.Rows
+            Try
                 Dim cmdText As String = "Insert into " & QuoteName(argDT.TableName)
                 Dim Fields As String = "("
                 Dim Values As String = " Values("
@@ -259,10 +264,12 @@ Public Class mdiParent
                 cmdText &= Fields & ")" & Values & ")"
                 cmd = New SqlCommand(cmdText, SQLConn)
                 rows = cmd.ExecuteNonQuery
-            Next
-        Catch ex As Exception
-            MessageBox.Show("Error in Copy Table-" & ex.Message)
-        End Try
+            Catch ex As Exception
+                ' A row that fails is skipped; the rest of the table is still copied.
+                lastError = ex.Message
+            End Try
+        Next
+        If lastError.Length > 0 Then MessageBox.Show("Error in Copy Table-" & lastError)
         cmd = New SqlCommand("Set Identity_Insert " & QuoteName(argDT.TableName) & " OFF", SQLConn)
         rows = cmd.ExecuteNonQuery
 

@@ -284,6 +284,22 @@ Public Class CurvesLubeReportsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TwoStageStartingTorqueTakesTheHigherOfTheTwoModelsMinimumSpeeds()
+        Dim form = CalculatedSizingWindow(twoStage:=True)
+        Dim booster As New clstblModels
+        booster.Retrieve("206") : booster.Minspd = 500 : booster.Save()
+        gAdminMode = "Yes"
+        Try
+            Answering(Sub() Click(form, "Starting Torque"))
+            Dim rows = Previewed().Single.DataSource.Select("", "Sequence")
+            Assert.Equal(500.0, CDbl(rows(22)("Speed")))
+        Finally
+            gAdminMode = ""
+            Answering(Sub() form.Close())
+        End Try
+    End Sub
+
 #End Region
 
 #Region "Lube"

@@ -43,6 +43,23 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub ARenamedGasOrModelIsSavedOverItsOwnRow()
+        Dim gas As New clstblGases
+        Assert.True(gas.Retrieve("Methane"))
+        gas.GasName = "Natural gas"
+        Assert.True(gas.Save())
+        Assert.False(New clstblGases().Retrieve("Methane"))
+        Dim model As New clstblModels
+        Assert.True(model.Retrieve("4CC"))
+        Dim sequence = model.SelectionSequence
+        model.Model = "4CCX"
+        Assert.True(model.Save())
+        Assert.False(New clstblModels().Retrieve("4CC"))
+        Assert.True(model.Retrieve("4CCX"))
+        Assert.Equal(sequence, model.SelectionSequence)
+    End Sub
+
+    <Fact>
     Public Sub ProposalGetsItsIdentityAndDeletingItTakesItsSizings()
         Dim first As Integer = NewProposal()
         Dim second As Integer = NewProposal()

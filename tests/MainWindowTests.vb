@@ -91,7 +91,7 @@ Public Class MainWindowTests
             Assert.StartsWith("Database updates-", messages(0))
             Assert.Equal("two", Parameter("ScriptA"))
             Assert.Equal("2013.01.01", Parameter("DatabaseVersion"))
-            Assert.Empty(Directory.GetFiles("C:\TelviRex", "*.sql"))
+            Assert.Equal({"2014.01.01 broken.sql"}, Directory.GetFiles("C:\TelviRex", "*.sql").Select(Function(f) Path.GetFileName(f)))
         Finally
             main.Close()
             For Each name In Directory.GetFiles("C:\TelviRex", "*.sql")
@@ -141,6 +141,7 @@ Public Class MainWindowTests
         sizing.Create() : sizing.ProposalID = proposal.ProposalID : sizing.Alternate = 1 : sizing.Model = "4CC" : sizing.WetGas = 1 : sizing.Save()
         Dim gas As New clstblSizingGases
         gas.Create() : gas.SizingID = sizing.SizingID : gas.GasName = "Methane" : gas.GasAmount = 87.5 : gas.Save()
+        gas.Create() : gas.SizingID = sizing.SizingID : gas.GasName = "Ethane" : gas.GasAmount = 12.5 : gas.Save()
         Dim main = NewMain(source)
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
         Try
@@ -167,7 +168,14 @@ Public Class MainWindowTests
             Assert.Equal(proposal.ProposalID, restoredSizing.ProposalID)
             Assert.Equal(1S, restoredSizing.WetGas)
             Dim gases = New clstblSizingGases().RetrieveDT
-            Assert.Equal(87.5, CDbl(gases.Rows.Cast(Of DataRow).Single()("GasAmount")))
+            Assert.Equal({87.5, 12.5}, gases.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("GasAmount"))))
+
+            ' Imported again, the rows already there fail and the one that was deleted comes back.
+            Assert.True(restoredSizing.ExecuteSQL("Delete from tblSizingGases where GasName = 'Ethane'") > 0)
+            Dim again = Answering(Sub() Item(main, "ImportToolStripMenuItem").PerformClick())
+            Assert.Equal("Import Complete!", again.Last)
+            Assert.All(again.Take(again.Count - 1), Sub(m) Assert.StartsWith("Error in Copy Table-", m))
+            Assert.Equal({87.5, 12.5}, New clstblSizingGases().RetrieveDT.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("GasAmount"))))
         Finally
             main.Close()
             File.Delete(Path.Combine("C:\TelviRex", "telvirex.rfdb"))

@@ -173,6 +173,14 @@ Public Class SizingTests
         Assert.Equal(f.txtSpeedS1.Text, f.txtSpeedS2.Text)
         Assert.NotEqual("27.37", f.txtDischgPressureS1.Text)
 
+        ' A stage torque stored in Nm is shown in Nm and totalled in stage 1's lbf-ft.
+        Dim stage2 As New clstblSizings
+        Assert.True(stage2.Retrieve2ndStage(giSizingID))
+        stage2.OperatingTorque = 135.6 : stage2.OperatingTorqueUOM = 2 : stage2.Save()
+        Assert.Equal({"Already at the first Alternate."}, Answering(Sub() f.btnPrev.PerformClick()))
+        Assert.Equal({"Nm", "135.6"}, {f.lblOpTorqueUOMS2.Text, f.lblOpTorqueS2.Text})
+        Assert.Equal(CDbl(f.lblOpTorqueS1.Text) + 100, CDbl(f.lblTotalOpTorque2c.Text), 1)
+
         ' Per stage, a speed lock needs that stage's model lock; with one drive it locks both speeds.
         f.TabControl1.SelectedTab = f.tab2StagePerStage
         Assert.Equal({"Model must be locked to lock Speed."}, Answering(Sub() f.btnLockSpeed1.PerformClick()))
