@@ -361,6 +361,18 @@ Public Class SizingTests
         Assert.Contains(1013, WarningNumbers(giSizingID))
     End Sub
 
+    <Fact>
+    Public Sub InletSideVBeltNoteGivesTheRequiredSheaveAboveTheModelsMinimum()
+        ' A thick shaft extension and a narrow sheave range put 4CC on the second root: about a
+        ' 1 in sheave, above the model's own 0.5 in.
+        Dim model As New clstblModels
+        model.Retrieve("4CC") : model.ShaftD3 = 4 : model.SDMIN = 0.5 : model.SDMAX = 1.025 : model.Save()
+        Dim result = 0
+        Size(AirSizing(500, 15), result)
+        Dim note = New clstblSizingWarnings().RetrieveDTSizingWarnings(giSizingID).Select("SizeWarningNumber = 1027").Single
+        Assert.InRange(CDbl(note("Parm1")), 0.95, 1.025)
+    End Sub
+
     <Theory>
     <InlineData(5, 14.7, "Vacuum Compressor")>
     <InlineData(2, 8, "Vacuum Pump")>
