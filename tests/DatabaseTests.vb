@@ -40,10 +40,13 @@ Public Class DatabaseTests
         Assert.True(parameter.RetrieveByName("TestName"))
         Assert.Equal("two", parameter.Value)
         Assert.False(parameter.RetrieveByName("Missing"))
+        again.Name = "TestRenamed"
+        Assert.True(again.Save())
+        Assert.False(parameter.RetrieveByName("TestName"))
     End Sub
 
     <Fact>
-    Public Sub ARenamedGasOrModelIsSavedOverItsOwnRow()
+    Public Sub ARenamedGasModelOrOilIsSavedOverItsOwnRow()
         Dim gas As New clstblGases
         Assert.True(gas.Retrieve("Methane"))
         gas.GasName = "Natural gas"
@@ -57,6 +60,11 @@ Public Class DatabaseTests
         Assert.False(New clstblModels().Retrieve("4CC"))
         Assert.True(model.Retrieve("4CCX"))
         Assert.Equal(sequence, model.SelectionSequence)
+        Dim oil As New clstblLubeOils
+        Assert.True(oil.Retrieve(""))
+        oil.OilType = "Standard"
+        Assert.True(oil.Save())
+        Assert.False(New clstblLubeOils().Retrieve(""))
     End Sub
 
     <Fact>
