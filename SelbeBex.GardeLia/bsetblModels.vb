@@ -1485,9 +1485,9 @@ Public MustInherit Class bsetblModels
     End Function
 
     ''' <summary>
-    ''' Deletes every row whose Model equals the Model it was loaded or saved with. On success the record is marked
-    ''' neither new nor dirty, but the fields and the loaded table keep their values. After a
-    ''' property change, a later Save would issue an Update, not an Insert.
+    ''' Deletes every row whose Model equals the Model it was loaded or saved with. On success the
+    ''' record is marked neither new nor dirty, but the fields and the loaded table keep their
+    ''' values. After a property change, a later Save would issue an Update, not an Insert.
     ''' </summary>
     Public Function Delete() As Boolean
 

@@ -296,7 +296,7 @@ Partial Public Class frmSizing
             sugHorsepower = clsSizing.RequiredHP() + clsSizing2.RequiredHP()
             ' Both stages were sized at the higher of the two model minimums.
             Models.Retrieve(clsSizing2.Model)
-            If Models.Minspd < minSpeed Then Models.Retrieve(clsSizing.Model)
+            If Models.Minspd > minSpeed Then minSpeed = Models.Minspd
         End If
 
         If sugHorsepowerUOM = 1 Then
@@ -304,10 +304,10 @@ Partial Public Class frmSizing
             ' 33000 ft·lbf/min per hp divided by 2π·rev/min gives lbf-ft, so Minspd is treated as
             ' rev/min. Example: 100 hp at 1000 rpm gives 3,300,000 / 6283.2 ≈ 525 lbf-ft. A Minspd
             ' of zero makes the quotient infinite, and it cannot be stored in the Decimal torque.
-            torque = Convert.ToDouble(sugHorsepower * 33000) / (2 * Math.PI * Models.Minspd)
+            torque = Convert.ToDouble(sugHorsepower * 33000) / (2 * Math.PI * minSpeed)
         Else
             torqueUnits = "Nm"
-            torque = Convert.ToDouble(sugHorsepower * 1000) / (2 * Math.PI * Models.Minspd / 60)
+            torque = Convert.ToDouble(sugHorsepower * 1000) / (2 * Math.PI * minSpeed / 60)
         End If
 
         ' Each Vol entry is a fraction of full torque, paired by index with the Spd entry below as
@@ -333,7 +333,7 @@ Partial Public Class frmSizing
             TorqueCurveData.ID = 1
             TorqueCurveData.Alternate = clsSizing.Alternate
             TorqueCurveData.Sequence = i
-            TorqueCurveData.Speed = Models.Minspd * CDbl(Spd(i))
+            TorqueCurveData.Speed = minSpeed * CDbl(Spd(i))
             ' Torque is stored in the Volume and VolumeUOM columns of the curve table.
             TorqueCurveData.Volume = torque * CDbl(Vol(i))
             TorqueCurveData.VolumeUOM = torqueUnits
